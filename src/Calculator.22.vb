@@ -50,8 +50,8 @@ Partial Public Class Calculator
         Dim sysfol As String = "C:\windows\system32\"
         GRbox.Image = New Bitmap(GRbox.Width, GRbox.Height, Imaging.PixelFormat.Format24bppRgb)
         graphics1.myWindow.Image = New Bitmap(GRbox.Width, GRbox.Height, Imaging.PixelFormat.Format24bppRgb)
-        PTgraphics = Graphics.FromImage(GRbox.Image)
-        EXgraphics = Graphics.FromImage(graphics1.myWindow.Image)
+        PTgraphics = Drawing.Graphics.FromImage(GRbox.Image)
+        EXgraphics = Drawing.Graphics.FromImage(graphics1.myWindow.Image)
         ImageFormat = Imaging.ImageFormat.Jpeg
         PTgraphics.Clear(Color.White)
         EXgraphics.Clear(Color.White)

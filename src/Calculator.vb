@@ -291,7 +291,7 @@ Partial Public Class Calculator
     ''' <summary>
     ''' Both names are typed Graphics; the As clause applies to every name in the list.
     ''' </summary>
-    Dim PTgraphics, EXgraphics As Graphics
+    Dim PTgraphics, EXgraphics As Drawing.Graphics
     Dim ImageFormat As ImageFormat
     ''' <summary>
     ''' Both names are typed Pen.

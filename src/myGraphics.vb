@@ -34,7 +34,7 @@ Public Class myGraphics
 
         ' Each click replaces the earlier image with a blank bitmap the size of the picture box.
         myWindow.Image = New Bitmap(myWindow.Width, myWindow.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
-        MyGraph = Graphics.FromImage(myWindow.Image)
+        MyGraph = Drawing.Graphics.FromImage(myWindow.Image)
         MyGraph.DrawLine(myPen, 5, 5, 50, 50)
 
         MyGraph.DrawLine(myPen, 300, 50, 200, 280)

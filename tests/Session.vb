@@ -1,0 +1,91 @@
+''' <summary>
+''' Runs the real Calculator form in a fresh folder, as a first run: the EULA that start-up shows
+''' is accepted through its own EULAaccept control and closed.
+''' </summary>
+Public Class Session
+    Implements IDisposable
+
+    Public Calc As PapertapeCalculator.Calculator
+    Public ReadOnly Folder As String
+    Private ReadOnly home As String = Environment.CurrentDirectory
+    ''' <summary>How often start-up showed the EULA.</summary>
+    Public EulaShown As Integer
+
+    Public Sub New()
+        Folder = Path.Combine(Path.GetTempPath(), "ptc-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        For Each f In New String() {"EULA.rtf", "Papertape Calculator Documentation.rtf"}
+            If File.Exists(Path.Combine(home, f)) Then File.Copy(Path.Combine(home, f), Path.Combine(Folder, f))
+        Next
+        Start()
+    End Sub
+
+    ''' <summary>Starts the calculator (again) in this session's folder.</summary>
+    Public Sub Start()
+        Environment.CurrentDirectory = Folder
+        Calc = New PapertapeCalculator.Calculator()
+        OnDialog(Of PapertapeCalculator.EULA)(Sub(d)
+                                                 EulaShown += 1
+                                                 d.EULAaccept.Checked = True
+                                                 d.Button1.PerformClick()
+                                             End Sub)
+        Calc.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next modal dialog of type T once it is open; a dialog blocks the test's own
+    ''' thread, so a timer in its message loop does the answering.
+    ''' </summary>
+    Public Sub OnDialog(Of T As Form)(ByVal answer As Action(Of T))
+        Dim tick As New Timer With {.Interval = 50}
+        AddHandler tick.Tick, Sub()
+                                  Dim d = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                  If d Is Nothing Then Exit Sub
+                                  tick.Stop() : tick.Dispose()
+                                  answer(d)
+                              End Sub
+        tick.Start()
+    End Sub
+
+    Public Sub Press(ParamArray buttons() As Button)
+        For Each b In buttons
+            b.PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>Types a number on the keypad digit by digit; a minus sign goes on with +/-.</summary>
+    Public Sub Key(ByVal number As String)
+        For Each ch In number.TrimStart("-"c)
+            Press(If(ch = "."c, Calc.decimal_Renamed, CType(CallByName(Calc, "bttn" & ch, CallType.Get), Button)))
+        Next
+        If number.StartsWith("-") Then Press(Calc.plusminus)
+    End Sub
+
+    ''' <summary>Types each number and presses ENTER after it.</summary>
+    Public Sub Enter(ParamArray numbers() As String)
+        For Each number In numbers
+            Key(number) : Calc.ENTER.PerformClick()
+        Next
+    End Sub
+
+    Public ReadOnly Property Tape As String()
+        Get
+            Return Calc.papertape.Items.Cast(Of Object).Select(Function(o) CStr(o).Trim()).ToArray()
+        End Get
+    End Property
+
+    Public Sub Close()
+        FileSystem.FileClose()
+        Calc.Close() : Calc.Dispose()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Close()
+        Environment.CurrentDirectory = home
+        Try
+            Directory.Delete(Folder, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+End Class
