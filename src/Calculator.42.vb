@@ -11,8 +11,18 @@ Partial Public Class Calculator
         ' allfunck_Click and ythpower clear equation but leave ENTER visible.
         If equation = "" Then equal.Focus() : Exit Sub
         Select Case equation
-            Case "quadratic"
-                enterquadratic()
+            Case "quadratic", "cubic"
+                enterpolynomial()
+            Case "bessel"
+                enterbessel()
+            Case "line", "plane"
+                enterline()
+            Case "givenYfindX"
+                entergivenY()
+            Case "primenumber"
+                enterprime()
+            Case "IdealGasLaw"
+                entergas()
         End Select
         equal.Focus()
     End Sub
@@ -47,33 +57,287 @@ Partial Public Class Calculator
     End Function
 
     ''' <summary>
-    ''' aX^2 + bX + c = 0: a, b and c, then both roots, real or complex.
+    ''' The coefficients a, b, c (and d) of aX^2 + bX + c = 0 or aX^3 + bX^2 + cX + d = 0, then the
+    ''' roots.
     ''' </summary>
-    Private Sub enterquadratic()
+    Private Sub enterpolynomial()
         If Not acceptentry() Then Exit Sub
         Select Case quad
             Case "a"
                 If Val(Display.Text) = 0 Then reenter() : Exit Sub
                 qda = Trim(Display.Text) : strqda = stump
-                liste("a= " & stump) : nextprompt("input b", "b")
             Case "b"
                 qdb = Trim(Display.Text) : strqdb = stump
-                liste("b= " & stump) : nextprompt("input c", "c")
             Case "c"
                 qdc = Trim(Display.Text) : strqdc = stump
-                liste("c= " & stump)
-                r = Val(qdb) ^ 2 - 4 * Val(qda) * Val(qdc)
-                Dim twoa As Double = 2 * Val(qda)
-                If r >= 0 Then
-                    XX1 = processnumber1(Str((-Val(qdb) + Math.Sqrt(r)) / twoa))
-                    XX2 = processnumber1(Str((-Val(qdb) - Math.Sqrt(r)) / twoa))
-                Else
-                    XX1 = complextext(-Val(qdb) / twoa, Math.Sqrt(-r) / twoa)
-                    XX2 = complextext(-Val(qdb) / twoa, -Math.Sqrt(-r) / twoa)
-                End If
-                liste("------------") : liste("X1= " & XX1) : liste("X2= " & XX2) : liste("")
-                equationselect = "parabola2"
-                nextprompt("input a", "a")
+            Case "d"
+                qdd = Trim(Display.Text)
         End Select
+        liste(quad & "= " & stump)
+        If quad = "c" And equation = "quadratic" Then
+            quadraticroots()
+        ElseIf quad = "d" Then
+            cubicroots()
+        Else
+            nextprompt("input " & Chr(Asc(quad) + 1), Chr(Asc(quad) + 1))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Both roots of aX^2 + bX + c = 0, real or complex.
+    ''' </summary>
+    Private Sub quadraticroots()
+        r = Val(qdb) ^ 2 - 4 * Val(qda) * Val(qdc)
+        Dim twoa As Double = 2 * Val(qda)
+        If r >= 0 Then
+            XX1 = processnumber1(Str((-Val(qdb) + Math.Sqrt(r)) / twoa))
+            XX2 = processnumber1(Str((-Val(qdb) - Math.Sqrt(r)) / twoa))
+        Else
+            XX1 = complextext(-Val(qdb) / twoa, Math.Sqrt(-r) / twoa)
+            XX2 = complextext(-Val(qdb) / twoa, -Math.Sqrt(-r) / twoa)
+        End If
+        liste("------------") : liste("X1= " & XX1) : liste("X2= " & XX2) : liste("")
+        equationselect = "parabola2"
+        nextprompt("input a", "a")
+    End Sub
+
+    ''' <summary>
+    ''' The real cube root, also of a negative number, where ^ (1 / 3) gives NaN.
+    ''' </summary>
+    Private Function cuberoot(ByVal u As Double) As Double
+        Return Math.Sign(u) * Math.Abs(u) ^ (1 / 3)
+    End Function
+
+    ''' <summary>
+    ''' The roots of aX^3 + bX^2 + cX + d = 0 by Cardano's formulas: one real root and a complex
+    ''' pair, or three real roots.
+    ''' </summary>
+    Private Sub cubicroots()
+        Dim b3 As Double = Val(qdb) / Val(qda), c3 As Double = Val(qdc) / Val(qda), d3 As Double = Val(qdd) / Val(qda)
+        Dim shift As Double = -b3 / 3
+        p = c3 - b3 ^ 2 / 3 : q = 2 * b3 ^ 3 / 27 - b3 * c3 / 3 + d3 : r = (q / 2) ^ 2 + (p / 3) ^ 3
+        ' Rounding must not give a double root a tiny imaginary part.
+        If Math.Abs(r) <= 0.000000000001 * ((q / 2) ^ 2 + Math.Abs(p / 3) ^ 3) Then r = 0
+        If r > 0 Then
+            cubeA = cuberoot(-q / 2 + Math.Sqrt(r)) : cubeB = cuberoot(-q / 2 - Math.Sqrt(r))
+            X11 = cubeA + cubeB + shift
+            XX1 = processnumber1(Str(X11))
+            XX2 = complextext(-(cubeA + cubeB) / 2 + shift, (cubeA - cubeB) * Math.Sqrt(3) / 2)
+            XX3 = complextext(-(cubeA + cubeB) / 2 + shift, -(cubeA - cubeB) * Math.Sqrt(3) / 2)
+        ElseIf r = 0 Then
+            cubeA = cuberoot(-q / 2) : X11 = 2 * cubeA + shift
+            XX1 = processnumber1(Str(X11)) : XX2 = processnumber1(Str(-cubeA + shift)) : XX3 = XX2
+        Else
+            pp = Math.Acos(Math.Max(-1, Math.Min(1, (-q / 2) / Math.Sqrt(-(p / 3) ^ 3)))) : pp2 = 2 * Math.Sqrt(-p / 3)
+            X11 = pp2 * Math.Cos(pp / 3) + shift
+            XX1 = processnumber1(Str(X11))
+            XX2 = processnumber1(Str(pp2 * Math.Cos((pp + 2 * Math.PI) / 3) + shift))
+            XX3 = processnumber1(Str(pp2 * Math.Cos((pp + 4 * Math.PI) / 3) + shift))
+        End If
+        liste("------------") : liste("X1= " & XX1) : liste("X2= " & XX2) : liste("X3= " & XX3) : liste("")
+        equationselect = "cubic2"
+        nextprompt("input a", "a")
+    End Sub
+
+    ''' <summary>
+    ''' The Bessel function of the first kind, J_n(x), by its power series.
+    ''' </summary>
+    Private Sub enterbessel()
+        Select Case quad
+            Case "n"
+                ' The prompt's "(0)" is the default order.
+                If Display.Text = "input n (0)" Then Display.Text = "0"
+                If Not acceptentry() Then Exit Sub
+                If Int(Val(Display.Text)) <> Val(Display.Text) Or Math.Abs(Val(Display.Text)) > 100 Then reenter() : Exit Sub
+                qda = Trim(Display.Text) : liste("n= " & stump) : nextprompt("input x", "x")
+            Case "x"
+                If Not acceptentry() Then Exit Sub
+                qdb = Trim(Display.Text) : liste("x= " & stump)
+                Dim order As Integer = Math.Abs(CInt(Val(qda)))
+                mantissa = Val(qdb) / 2
+                nkfactoral = 1
+                For factrl = 2 To order
+                    nkfactoral = nkfactoral * factrl
+                Next
+                kfactoral = 1 : JJJ = 0
+                For k As Integer = 0 To 200
+                    If k > 0 Then kfactoral = kfactoral * k : nkfactoral = nkfactoral * (order + k)
+                    rootmantissa = mantissa ^ (2 * k + order)
+                    JJ = (-1) ^ k * rootmantissa / (kfactoral * nkfactoral)
+                    JJJ = JJJ + JJ
+                    If JJ = 0 Or (k >= 1 And Math.Abs(JJ) < 0.000000000000001 * Math.Abs(JJJ)) Then Exit For
+                Next
+                ' J of -n is (-1)^n times J of n.
+                If Val(qda) < 0 And order Mod 2 = 1 Then JJJ = -JJJ
+                processnumber(Str(JJJ))
+                liste("------------") : liste("J" & Val(qda) & "= " & stump) : liste("")
+                nextprompt("input n (0)", "n")
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Line: Y = mX + b. Plane: Z = m1 X + m2 Y + b. Both then loop on new X values.
+    ''' </summary>
+    Private Sub enterline()
+        If Not acceptentry() Then Exit Sub
+        Dim value As Double = Val(Display.Text)
+        Select Case equation & quad
+            Case "linem"
+                qda = Trim(Display.Text) : liste("m= " & stump) : nextprompt("Intercept", "b")
+            Case "lineb"
+                qdb = Trim(Display.Text) : liste("b= " & stump)
+                equationselect = "line"
+                nextprompt("input X", "x")
+            Case "linex"
+                liste("X= " & stump)
+                processnumber(Str(linevalue(Val(qda), Val(qdb), value)))
+                liste("Y= " & stump) : liste("")
+                nextprompt("input X", "x")
+            Case "planem"
+                qda = Trim(Display.Text) : liste("m1= " & stump) : nextprompt("Input slope 2", "m2")
+            Case "planem2"
+                qdb = Trim(Display.Text) : liste("m2= " & stump) : nextprompt("Intercept", "b")
+            Case "planeb"
+                qdc = Trim(Display.Text) : liste("b= " & stump) : nextprompt("input X", "x")
+            Case "planex"
+                qdd = Trim(Display.Text) : liste("X= " & stump) : nextprompt("input Y", "y")
+            Case "planey"
+                liste("Y= " & stump)
+                processnumber(Str(Val(qda) * Val(qdd) + Val(qdb) * value + Val(qdc)))
+                liste("Z= " & stump) : liste("")
+                nextprompt("input X", "x")
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' The user's formula at the field x, replayed through the keypad engine. False when the
+    ''' engine overflowed, which clears the flow, or failed.
+    ''' </summary>
+    Private Function formulavalue(ByVal formula As String, ByRef fx As Double) As Boolean
+        Dim flow As String = equation
+        ' The "=" inside the formula must take the normal path, not come back here.
+        equation = ""
+        fx = calculateequation(formula)
+        If Not ENTER.Visible Then liste("CALCULATOR OVERFLOW.") : Return False
+        equation = flow
+        Return eror = 0
+    End Function
+
+    ''' <summary>
+    ''' Given Y, finds X with f(X) = Y by Newton's method with a numerical derivative.
+    ''' </summary>
+    Private Sub entergivenY()
+        If Not acceptentry() Then Exit Sub
+        y = Val(Display.Text)
+        liste("Y= " & stump)
+        slashes = ""
+        Dim counter As Integer, fx, slope, dx As Double
+        x = 0
+        For counter = 1 To 100
+            If Not formulavalue(equationstring, fx) Then Exit Sub
+            eqnYdifference = fx - y
+            If Math.Abs(eqnYdifference) <= 0.0000000001 * (1 + Math.Abs(y)) Then Exit For
+            fixx = 0.000001 * (1 + Math.Abs(x)) : x = x + fixx
+            If Not formulavalue(equationstring, fx) Then Exit Sub
+            ydifference = fx - y : x = x - fixx
+            slope = (ydifference - eqnYdifference) / fixx
+            If slope = 0 Then
+                ' Flat: move on; a flat default start is rejected.
+                x = x + 1 : If counter = 1 Then RejectDefault = 1
+            Else
+                dx = eqnYdifference / slope
+                If counter > 1 And Math.Abs(eqnYdifference) > Math.Abs(oldydifference) Then dx = dx / 2
+                oldydifference = eqnYdifference : x = x - dx
+                If Math.Abs(dx) <= 0.000000000001 * (1 + Math.Abs(x)) Then Exit For
+            End If
+        Next
+        If Not formulavalue(equationstring, fx) Then Exit Sub
+        handleend(x, fx, counter, 0)
+        operationexecute = 1 : decimalcount = 0 : digitcount = 0
+    End Sub
+
+    ''' <summary>
+    ''' Prime factors by trial division, as "= 2^3", "* 3^2", "* 5".
+    ''' </summary>
+    Private Sub enterprime()
+        If Not acceptentry() Then Exit Sub
+        Dim number As Double = Val(Display.Text)
+        ' Whole numbers are exact in a Double up to 2^53.
+        If number <> Int(number) Or number < 2 Or number > 2 ^ 53 Then reenter() : Exit Sub
+        SDT = Trim(Display.Text)
+        liste(Format(number, "0"))
+        Dim rest As Double = number, divisor As Double = 2, power As Integer, sign As String = "= "
+        Do While divisor * divisor <= rest
+            power = 0
+            Do While rest Mod divisor = 0
+                rest = rest / divisor : power = power + 1
+            Loop
+            If power > 0 Then
+                liste(sign & Format(divisor, "0") & If(power > 1, "^" & power, "")) : sign = "* "
+            End If
+            divisor = If(divisor = 2, 3, divisor + 2)
+        Loop
+        If sign = "= " Then
+            liste("= " & Format(number, "0") & "  (prime)")
+        ElseIf rest > 1 Then
+            liste("* " & Format(rest, "0"))
+        End If
+        liste("")
+        nextprompt("Enter Number", "SDT")
+    End Sub
+
+    ''' <summary>
+    ''' PV = nRT: P, V, n and T in turn; the one left at its prompt is solved for.
+    ''' </summary>
+    Private Sub entergas()
+        Dim gaslabel As String = quad, unit As String = "", prompt As String = "", nextp As String = "", nextq As String = ""
+        Dim kelvin As String = If(ainttog = "latmkelvin", "temp. (K)", "temp. (°C)")
+        Select Case quad
+            Case "P"
+                prompt = "P (atm)" : unit = "atm" : nextp = "vol. (l)" : nextq = "V"
+            Case "V"
+                prompt = "vol. (l)" : unit = "l" : nextp = "moles" : nextq = "n"
+            Case "n"
+                prompt = "moles" : unit = "mol" : nextp = kelvin : nextq = "T"
+            Case "T"
+                prompt = kelvin : unit = If(ainttog = "latmkelvin", "K", "°C")
+        End Select
+        If Display.Text = prompt Then
+            ' Only one quantity may be unknown.
+            If qda <> "" Then reenter() : Exit Sub
+            qda = quad : qde = unit : liste(gaslabel & "= ?")
+        Else
+            If Not acceptentry() Then Exit Sub
+            Dim value As Double = Val(Display.Text)
+            If value + If(quad = "T", Tcorrection, 0) <= 0 Then reenter() : Exit Sub
+            Select Case quad
+                Case "P" : p = value
+                Case "V" : vol = value
+                Case "n" : moles = value
+                Case "T" : temp = value
+            End Select
+            liste(gaslabel & "= " & stump & " " & unit)
+        End If
+        If quad <> "T" Then nextprompt(nextp, nextq) : Exit Sub
+        Dim kelvins As Double = temp + Tcorrection, answer As Double
+        Select Case qda
+            Case "P"
+                p = moles * RR * kelvins / vol : answer = p
+            Case "V"
+                vol = moles * RR * kelvins / p : answer = vol
+            Case "n"
+                moles = p * vol / (RR * kelvins) : answer = moles
+            Case "T"
+                temp = p * vol / (moles * RR) - Tcorrection : answer = temp
+        End Select
+        liste("------------")
+        If qda = "" Then
+            liste("No unknown.")
+        Else
+            processnumber(Str(answer)) : liste(qda & "= " & stump & " " & qde)
+        End If
+        liste("")
+        qda = "" : qde = "" : p = 0 : vol = 0 : moles = 0 : temp = 0
+        nextprompt("P (atm)", "P")
     End Sub
 End Class
