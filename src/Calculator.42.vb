@@ -23,6 +23,12 @@ Partial Public Class Calculator
                 enterprime()
             Case "IdealGasLaw"
                 entergas()
+            Case "dayofweek", "daysbetweendates"
+                enterdate()
+            Case "numintegration"
+                enterarea()
+            Case "stddevgroup"
+                entergroup()
         End Select
         equal.Focus()
     End Sub
@@ -340,4 +346,190 @@ Partial Public Class Calculator
         qda = "" : qde = "" : p = 0 : vol = 0 : moles = 0 : temp = 0
         nextprompt("P (atm)", "P")
     End Sub
+
+    ''' <summary>
+    ''' The date typed after "@" on a date prompt; the display shows only its last 13 characters.
+    ''' A bad date is refused and the same prompt shown again.
+    ''' </summary>
+    Private Function acceptdate(ByVal prompt As String, ByRef t As String) As Boolean
+        t = Trim(If(fulldisplay <> "", fulldisplay, Display.Text))
+        If t.StartsWith("@") Then t = Mid(t, 2)
+        ' The "=" key adds itself to a date typed as text.
+        If t.EndsWith("=") Then t = Strings.Left(t, Len(t) - 1)
+        t = Trim(t)
+        If IsDate(t) Then Return True
+        liste("Bad date. Precede with '@'.")
+        nextprompt(prompt, quad)
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Day of week, date from a number of days, and days between two dates.
+    ''' </summary>
+    Private Sub enterdate()
+        Dim t As String = ""
+        Select Case equation & ainttog & quad
+            Case "dayofweekDateSDT"
+                If Not acceptdate("Enter Date", t) Then Exit Sub
+                SDT = t
+                liste("@" & t) : liste("= " & CDate(t).DayOfWeek.ToString()) : liste("")
+                nextprompt("Enter Date", "SDT")
+            Case "daysbetweendatesDateSDT"
+                If Not acceptdate("Enter Date", t) Then Exit Sub
+                SDT = t : liste("@" & t) : nextprompt("# of Days", "ndays")
+            Case "daysbetweendatesDatendays"
+                If Not acceptentry() Then Exit Sub
+                Dim ndays As Double = Fix(Val(Display.Text)), later As Date
+                Try
+                    later = DateAdd("d", ndays, CDate(SDT))
+                Catch ex As ArgumentException
+                    reenter() : Exit Sub
+                End Try
+                liste("+ " & ndays & " days") : liste("------------")
+                liste("= " & FormatDateTime(later, DateFormat.ShortDate) & "  " & later.DayOfWeek.ToString()) : liste("")
+                nextprompt("Enter Date", "SDT")
+            Case "daysbetweendatesDaysSDT"
+                If Not acceptdate("First Date", t) Then Exit Sub
+                SDT = t : liste("First Date: " & t) : nextprompt("Second Date", "EDT")
+            Case "daysbetweendatesDaysEDT"
+                If Not acceptdate("Second Date", t) Then Exit Sub
+                EDT = t : liste("Second Date: " & t)
+                Dim between As Long = DateDiff("d", CDate(SDT), CDate(EDT))
+                liste("------------") : liste("= " & between & " days") : liste("")
+                nextprompt("First Date", "SDT")
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' The area under the normal curve, a parabola or the user's curve between two limits, by
+    ''' Simpson's rule.
+    ''' </summary>
+    Private Sub enterarea()
+        If Not acceptentry() Then Exit Sub
+        Dim value As Double = Val(Display.Text)
+        Select Case ainttog & quad
+            Case "normalcurveP"
+                meen = value : liste("mean= " & stump) : nextprompt("Std. Deviation", "sd")
+            Case "normalcurvesd"
+                ' normalcurvevalue answers 1 for a zero deviation.
+                If value <= 0 Then reenter() : Exit Sub
+                stddev = value : liste("s= " & stump)
+                equationselect = "normalcurve"
+                nextprompt("X (lower limit)", "x1")
+            Case "parabolaP"
+                p = value : liste("a= " & stump) : nextprompt("input b", "sd")
+            Case "parabolasd"
+                sd = value : liste("b= " & stump) : nextprompt("input c", "c")
+            Case "parabolac"
+                c = value : liste("c= " & stump)
+                equationselect = "parabola"
+                nextprompt("X (lower limit)", "x1")
+            Case Else
+                If quad = "x1" Then Xlow = value : liste("X1= " & stump) : nextprompt("X (upper limit)", "x2") : Exit Sub
+                liste("X2= " & stump)
+                ' Each sample of the user's curve replays the formula through the keypad.
+                Dim intervals As Integer = If(ainttog = "usercurve", 100, 1000)
+                Dim sum, fk, previous As Double
+                Xwidth = (value - Xlow) / intervals
+                If ainttog = "usercurve" Then divbyzero2 = 1
+                For k As Integer = 0 To intervals
+                    Dim xk As Double = Xlow + k * Xwidth
+                    Select Case ainttog
+                        Case "parabola"
+                            fk = parabolavalue(p, sd, c, xk)
+                        Case "normalcurve"
+                            fk = normalcurvevalue(meen, stddev, xk)
+                        Case Else
+                            x = xk
+                            If Not formulavalue(usercurver, fk) Then divbyzero2 = 0 : Exit Sub
+                            ' A division by zero in the formula takes the sample before.
+                            If divbyzeroACTIVE = 1 Then fk = previous : divbyzeroACTIVE = 0 : slashes = slashes & "|"
+                            previous = fk
+                    End Select
+                    sum = sum + fk * If(k = 0 Or k = intervals, 1, If(k Mod 2 = 1, 4, 2))
+                Next
+                divbyzero2 = 0 : ebox.Visible = False
+                area = Xwidth / 3 * sum
+                processnumber(Str(area))
+                liste("------------") : liste("Area= " & stump)
+                If slashes <> "" Then liste("Div/0= " & slashes) : slashes = ""
+                liste("")
+                nextprompt("X (lower limit)", "x1")
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Grouped data: value and population pairs, each row with the statistic so far; "+" closes
+    ''' the set.
+    ''' </summary>
+    Private Sub entergroup()
+        If Not acceptentry() Then Exit Sub
+        If quad = "p" Then v = Val(Display.Text) : nextprompt("population", "pop") : Exit Sub
+        p = Val(Display.Text)
+        If p <= 0 Then reenter() : Exit Sub
+        meancount = meancount + 1 : checkmeancount() : meendata(meancount) = v : meddata(meancount) = p
+        meencount = meencount + p : firstnumber = Str(Val(firstnumber) + v * p) : firstnumbersquared = firstnumbersquared + v ^ 2 * p
+        ' plus_Click reads sumfxsqrd and nmusqrd when it closes the set.
+        sumfxsqrd = firstnumbersquared
+        meen = Val(firstnumber) / meencount : meensqrd = (firstnumbersquared / meencount) ^ 0.5
+        meensqrd2 = meen ^ 2 : nmusqrd = meencount * meensqrd2
+        Dim stat As Double
+        Select Case ainttog
+            Case "meangroup"
+                stat = meen
+            Case "rmsgroup"
+                stat = meensqrd
+            Case "variance", "stddev"
+                stat = (sumfxsqrd - nmusqrd) / meencount
+                If ainttog = "stddev" Then stat = Math.Sqrt(Math.Max(0, stat))
+            Case Else
+                stat = groupmedianmode()
+        End Select
+        processnumber(Str(stat))
+        liste(v & "   " & p & "    " & stump)
+        nextprompt("value", "p")
+    End Sub
+
+    ''' <summary>
+    ''' The median or the mode of the grouped pairs, sorted by value in values(1, i) and
+    ''' values(2, i). The mode is the value with the largest population, the smallest on a tie.
+    ''' </summary>
+    Private Function groupmedianmode() As Double
+        Dim count As Integer = CInt(meancount), hold As Double
+        For k As Integer = 1 To count
+            values(1, k) = meendata(k) : values(2, k) = meddata(k)
+        Next
+        For pass As Integer = 1 To count - 1
+            For k As Integer = 1 To count - pass
+                If values(1, k) > values(1, k + 1) Then
+                    hold = values(1, k) : values(1, k) = values(1, k + 1) : values(1, k + 1) = hold
+                    hold = values(2, k) : values(2, k) = values(2, k + 1) : values(2, k + 1) = hold
+                End If
+            Next
+        Next
+        If ainttog = "modegroup" Then
+            Dim best As Double = 0, bestvalue As Double, total As Double
+            For k As Integer = 1 To count
+                total = total + values(2, k)
+                If k = count OrElse values(1, k + 1) <> values(1, k) Then
+                    If total > best Then best = total : bestvalue = values(1, k)
+                    total = 0
+                End If
+            Next
+            Return bestvalue
+        End If
+        ' For an odd total N the middle position Int(N/2)+1; for an even one the mean of N/2 and N/2+1.
+        Dim middle As Double = Int(meencount / 2) + 1
+        If meencount / 2 = Int(meencount / 2) Then Return (groupvalueat(meencount / 2) + groupvalueat(middle)) / 2
+        Return groupvalueat(middle)
+    End Function
+
+    Private Function groupvalueat(ByVal position As Double) As Double
+        Dim cumulative As Double
+        For k As Integer = 1 To CInt(meancount)
+            cumulative = cumulative + values(2, k)
+            If cumulative >= position Then Return values(1, k)
+        Next
+        Return values(1, CInt(meancount))
+    End Function
 End Class

@@ -40,10 +40,28 @@ Public Class Session
     Public Sub OnDialog(Of T As Form)(ByVal answer As Action(Of T))
         Dim tick As New Timer With {.Interval = 50}
         AddHandler tick.Tick, Sub()
-                                  Dim d = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                  Dim d = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f IsNot Calc)
                                   If d Is Nothing Then Exit Sub
                                   tick.Stop() : tick.Dispose()
                                   answer(d)
+                              End Sub
+        tick.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next file dialog with the named file of this session's folder. Mono's dialog
+    ''' falls back to the desktop folder when the folder it last showed is gone, and refuses to open
+    ''' a file while that is missing too.
+    ''' </summary>
+    Public Sub OnFileDialog(ByVal name As String)
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
+        Dim tick As New Timer With {.Interval = 50}
+        AddHandler tick.Tick, Sub()
+                                  Dim d = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = "Open")
+                                  If d Is Nothing Then Exit Sub
+                                  tick.Stop() : tick.Dispose()
+                                  d.Controls.OfType(Of ComboBox)().First(Function(b) b.DropDownStyle = ComboBoxStyle.DropDown).Text = Path.Combine(Folder, name)
+                                  d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
                               End Sub
         tick.Start()
     End Sub
@@ -66,6 +84,14 @@ Public Class Session
     Public Sub Enter(ParamArray numbers() As String)
         For Each number In numbers
             Key(number) : Calc.ENTER.PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>Types text on the keyboard, as the form's key preview receives it.</summary>
+    Public Sub Type(ByVal text As String)
+        Dim onKeyPress = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each ch In text
+            onKeyPress.Invoke(Calc, {New KeyPressEventArgs(ch)})
         Next
     End Sub
 
