@@ -43,7 +43,7 @@ Partial Public Class Calculator
                     xy = Trim(xy)
                     ' One non-numeric entry ends the load. The counters and values read before it
                     ' stay in the fields.
-                    If IsNumeric(xy) Then Ypoint(bars) = xy Else : liste("Bad data set.") : FileClose() : Exit Sub
+                    If IsNumeric(xy) Then Ypoint(bars) = xy Else liste("Bad data set.") : FileClose() : Exit Sub
                     ' ymax and ymin are compared against whatever the fields already hold. A set
                     ' with only positive numbers therefore keeps the earlier ymin.
                     If Ypoint(bars) > ymax Then ymax = Ypoint(bars)
@@ -152,7 +152,7 @@ Partial Public Class Calculator
 
 
         If bars > 1 Then
-            If mean.Text <> "med" Then PTgraphics.DrawLine(bluepen, 2, ymean, 386, ymean) Else : PTgraphics.DrawLine(bluepen, 2, nextmedian, 386, nextmedian)
+            If mean.Text <> "med" Then PTgraphics.DrawLine(bluepen, 2, ymean, 386, ymean) Else PTgraphics.DrawLine(bluepen, 2, nextmedian, 386, nextmedian)
         End If
 
         ' A zero spread, from mode 4 or from identical values, draws no dashed band.
@@ -386,7 +386,7 @@ Partial Public Class Calculator
                 If minFILL > maxFILL Then tempz = minFILL : minFILL = maxFILL : maxFILL = tempz
                 If rawx >= minFILL / Xfactor And rawx <= maxFILL / Xfactor Then
                     If rawx <> 0 Then
-                        If newiy >= Ycorr Then PTgraphics.DrawLine(PTtoolA, newix, newiy - 1, newix, Ycorr + 1) Else : PTgraphics.DrawLine(PTtoolA, newix, newiy + 1, newix, Ycorr - 1)
+                        If newiy >= Ycorr Then PTgraphics.DrawLine(PTtoolA, newix, newiy - 1, newix, Ycorr + 1) Else PTgraphics.DrawLine(PTtoolA, newix, newiy + 1, newix, Ycorr - 1)
                     End If
                 End If
             End If
@@ -470,7 +470,7 @@ Partial Public Class Calculator
         End If
         ' Formatting happens only in currency mode, when openmoney is 1, or when ENTER is visible.
         ' openmoney is reset by each formatted call.
-        If Label4.Text = "Currency" Or openmoney = 1 Or ENTER.Visible Then openmoney = 0 Else : Return rawnumber
+        If Label4.Text = "Currency" Or openmoney = 1 Or ENTER.Visible Then openmoney = 0 Else Return rawnumber
         If rawnumber = "" Then Exit Function
         decimalize = 0
         rawnumber = Trim(rawnumber)
@@ -520,7 +520,7 @@ Partial Public Class Calculator
                 x = endpos - beginpos
             End While
             rawnumber = FormatNumber(rawnumber, 2)
-            If zz = 0 Then rawnumber = ds & rawnumber Else : rawnumber = "(" & ds & rawnumber & ")"
+            If zz = 0 Then rawnumber = ds & rawnumber Else rawnumber = "(" & ds & rawnumber & ")"
             zz = 0
             Return rawnumber
         End With

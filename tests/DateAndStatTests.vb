@@ -61,7 +61,7 @@ Public Class DateAndStatTests
             Assert.Equal("4   1    2.5", s.Tape.Last())
             s.Calc.StdDevGroup2.PerformClick()
             s.Press(s.Calc.plus)
-            Assert.Equal("s(pop)= 0.87", s.Tape.Reverse().Skip(1).First())
+            Assert.Equal("s(pop)= $ 0.87", s.Tape.Reverse().Skip(1).First())
 
             File.WriteAllText(Path.Combine(s.Folder, "group.txt"), "2 3" & vbCrLf & "4 1" & vbCrLf)
             s.OnFileDialog("group.txt")

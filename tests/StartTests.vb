@@ -25,7 +25,7 @@ Public Class StartTests
         Using s As New Session()
             s.Key("12") : s.Press(s.Calc.plus) : s.Key("30") : s.Press(s.Calc.equal)
             Assert.Equal("42", s.Calc.Display.Text.Trim())
-            Assert.Equal({"12", "+ 30", "-----------", "=  42"}, s.Tape.Where(Function(l) l <> "").Skip(4))
+            Assert.Equal({"$ 12.00", "+ $ 30.00", "-----------", "= $ 42.00"}, s.Tape.Where(Function(l) l <> "").Skip(4))
         End Using
     End Sub
 End Class
