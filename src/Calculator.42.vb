@@ -29,6 +29,8 @@ Partial Public Class Calculator
                 enterarea()
             Case "stddevgroup"
                 entergroup()
+            Case "mortgage", "maxloan", "amortize", "futurevalue", "presentvalue", "interestsinglevalue", "periodsinglevalue", "annuityfuture", "annuitypayment", "apresvalue", "amaxwithdrawal", "interestannuity"
+                enterfinance()
         End Select
         equal.Focus()
     End Sub
@@ -532,4 +534,247 @@ Partial Public Class Calculator
         Next
         Return values(1, CInt(meancount))
     End Function
+
+    ''' <summary>
+    ''' The prompts, quad codes, fields and tape labels of the three steps of each loan, single
+    ''' value and annuity flow. Amount labels start with two spaces.
+    ''' </summary>
+    Private Sub financesteps(ByRef prompts() As String, ByRef codes() As String, ByRef fields() As String, ByRef labels() As String)
+        Select Case equation & ainttog
+            Case "mortgage", "amortize"
+                prompts = {"inpt principal", "an. int. rate", "years"} : fields = {"prin", "intt", "nyears"} : labels = {"  principal", "% an. int. rate", " years"}
+            Case "maxloan"
+                prompts = {"max payment", "an. int. rate", "years"} : fields = {"rent", "intt", "nyears"} : labels = {"  max payment", "% an. int. rate", " years"}
+            Case "futurevalue"
+                prompts = {"Principal", "int. rate", "time periods"} : fields = {"P0", "interst", "nyears"} : labels = {"  principal", "% int. rate", " periods"}
+            Case "presentvalue"
+                prompts = {"target $$$", "int. rate", "time periods"} : fields = {"FV", "interst", "nyears"} : labels = {"  target", "% int. rate", " periods"}
+            Case "interestsinglevaluesingle"
+                prompts = {"init. principal", "end balance", "time periods"} : fields = {"P0", "FV", "nyears"} : labels = {"  principal", "  end balance", " periods"}
+            Case "periodsinglevalue"
+                prompts = {"init. principal", "end balance", "int. rate"} : fields = {"P0", "FV", "interst"} : labels = {"  principal", "  end balance", "% int. rate"}
+            Case "annuityfuture"
+                prompts = {"deposit", "int. rate", "periods"} : fields = {"rent", "interst", "nyears"} : labels = {"  deposit", "% int. rate", " periods"}
+            Case "annuitypayment"
+                prompts = {"Target Value", "int. rate", "periods"} : fields = {"FV", "interst", "nyears"} : labels = {"  target", "% int. rate", " periods"}
+            Case "apresvalue"
+                prompts = {"withdrawal", "int. rate", "periods"} : fields = {"WD", "interst", "nyears"} : labels = {"  withdrawal", "% int. rate", " periods"}
+            Case "amaxwithdrawal"
+                prompts = {"Principal", "int. rate", "periods"} : fields = {"P0", "interst", "nyears"} : labels = {"  principal", "% int. rate", " periods"}
+            Case "interestannuityloaninterest"
+                prompts = {"payment", "Loan Principal", "years"} : fields = {"rent", "prin", "nyears"} : labels = {"  payment", "  loan", " years"}
+            Case "interestannuityloanperiod"
+                prompts = {"payment", "Loan Principal", "an. int. rate"} : fields = {"rent", "prin", "intt"} : labels = {"  payment", "  loan", "% an. int. rate"}
+            Case "interestannuitypresent"
+                prompts = {"withdrawal", "present value", "periods"} : fields = {"WD", "P0", "nyears"} : labels = {"  withdrawal", "  present value", " periods"}
+            Case "interestannuitypperiods"
+                prompts = {"withdrawal", "present value", "int. rate"} : fields = {"WD", "P0", "interst"} : labels = {"  withdrawal", "  present value", "% int. rate"}
+            Case "interestannuityfuture"
+                prompts = {"deposit", "Target Value", "periods"} : fields = {"rent", "FV", "nyears"} : labels = {"  deposit", "  target", " periods"}
+            Case "interestannuityfperiods"
+                prompts = {"deposit", "Target Value", "int. rate"} : fields = {"rent", "FV", "interst"} : labels = {"  deposit", "  target", "% int. rate"}
+        End Select
+        codes = {"P", If(labels(1).StartsWith("%"), "r", "V"), If(labels(2).StartsWith("%"), "r", "n")}
+    End Sub
+
+    Private Function financefield(ByVal name As String) As Double
+        Select Case name
+            Case "prin" : Return prin
+            Case "intt" : Return intt
+            Case "nyears" : Return nyears
+            Case "rent" : Return rent
+            Case "P0" : Return P0
+            Case "interst" : Return interst
+            Case "FV" : Return FV
+            Case Else : Return WD
+        End Select
+    End Function
+
+    Private Sub setfinancefield(ByVal name As String, ByVal value As Double)
+        Select Case name
+            Case "prin" : prin = value
+            Case "intt" : intt = value
+            Case "nyears" : nyears = value
+            Case "rent" : rent = value
+            Case "P0" : P0 = value
+            Case "interst" : interst = value
+            Case "FV" : FV = value
+            Case "WD" : WD = value
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' One tape line: an amount in the money format after the prefix, or a rate or count.
+    ''' </summary>
+    Private Sub financeline(ByVal prefix As String, ByVal value As Double, ByVal label As String, Optional ByVal amount As Boolean = True)
+        processnumber(Str(value))
+        If amount Then liste(prefix & money(stump) & label) Else liste(prefix & stump & label)
+    End Sub
+
+    ''' <summary>
+    ''' Loans, single values and annuities: three values, then the result; amortization then gives
+    ''' the figures of each payment asked for.
+    ''' </summary>
+    Private Sub enterfinance()
+        Dim prompts(), codes(), fields(), labels() As String
+        financesteps(prompts, codes, fields, labels)
+        Dim stepno As Integer = Array.IndexOf(codes, quad)
+        If quad = "bound" Then stepno = 1
+        If quad = "k" Then amortizestep() : Exit Sub
+        If Not acceptentry() Then Exit Sub
+        Dim value As Double = Val(Display.Text)
+        Dim singlevalue As Boolean = equation = "futurevalue" Or equation = "presentvalue" Or equation.EndsWith("singlevalue")
+        If labels(stepno).StartsWith("%") Then
+            If value < 0 And Not singlevalue Or value <= -100 Then reenter() : Exit Sub
+        ElseIf labels(stepno).StartsWith(" ") And Not labels(stepno).StartsWith("  ") Then
+            If value <= 0 Then reenter() : Exit Sub
+        ElseIf value <= 0 And (equation.EndsWith("singlevalue") Or equation = "interestannuity") Then
+            reenter() : Exit Sub
+        End If
+        If quad = "bound" Then
+            setfinancefield(fields(1), value)
+            If boundbroken() Then Exit Sub
+            ' The refused value leaves the tape.
+            rw = rw - 1
+            financeline("", value, labels(1)) : financeline("  ", financefield(fields(2)), labels(2), False)
+            financeresult() : Exit Sub
+        End If
+        setfinancefield(fields(stepno), value)
+        If stepno = 2 And equation = "periodsinglevalue" And value = 0 Then reenter() : Exit Sub
+        If stepno = 2 And equation = "interestannuity" AndAlso boundbroken() Then Exit Sub
+        Dim amount As Boolean = labels(stepno).StartsWith("  ")
+        financeline(If(amount, "", "  "), value, labels(stepno), amount)
+        If stepno < 2 Then nextprompt(prompts(stepno + 1), codes(stepno + 1)) : Exit Sub
+        financeresult()
+    End Sub
+
+    ''' <summary>
+    ''' Rates and periods are solved only where the amounts allow it; otherwise the bound is shown
+    ''' as the prompt for a new second amount.
+    ''' </summary>
+    Private Function boundbroken() As Boolean
+        Dim bound As Double, prefix As String = "val < $", broken As Boolean
+        Select Case ainttog
+            Case "loaninterest"
+                bound = rent * nyears * 12 : broken = prin > bound : prefix = "loan<$"
+            Case "loanperiod"
+                bound = rent / (intt / 1200) : broken = intt > 0 And prin >= bound : prefix = "loan<$"
+            Case "present"
+                bound = WD * nyears : broken = P0 > bound
+            Case "pperiods"
+                bound = WD / (interst / 100) : broken = interst > 0 And P0 >= bound
+            Case "future"
+                bound = rent * nyears : broken = FV < bound : prefix = "val > $"
+        End Select
+        If Not broken Then Return False
+        processnumber(Str(bound))
+        nextprompt(prefix & stump, "bound")
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The periodic rate at which an annuity of the payment over the periods has the value given:
+    ''' bisection, as its present value falls and its future value rises with the rate.
+    ''' </summary>
+    Private Function solverate(ByVal future As Boolean, ByVal payment As Double, ByVal target As Double, ByVal periods As Double) As Double
+        Dim lo As Double = 0.0000000001, hi As Double = 1, middle As Double
+        ' At a rate of 0 the annuity is worth the sum of its payments: at the bound itself the rate is 0.
+        Dim sign As Integer = Math.Sign(payment * periods - target)
+        If sign = 0 Or (future And sign > 0) Or (Not future And sign < 0) Then Return 0
+        Do While Math.Sign(annuitygap(future, hi, payment, target, periods)) = sign And hi < 1000000
+            hi = hi * 2
+        Loop
+        For k As Integer = 1 To 200
+            middle = (lo + hi) / 2
+            If Math.Sign(annuitygap(future, middle, payment, target, periods)) = sign Then lo = middle Else hi = middle
+            If hi - lo < 0.000000000000001 Then Exit For
+        Next
+        Return (lo + hi) / 2
+    End Function
+
+    Private Function annuitygap(ByVal future As Boolean, ByVal rate As Double, ByVal payment As Double, ByVal target As Double, ByVal periods As Double) As Double
+        If future Then Return payment * ((1 + rate) ^ periods - 1) / rate - target
+        Return payment * (1 - (1 + rate) ^ -periods) / rate - target
+    End Function
+
+    ''' <summary>
+    ''' The result block of a loan, single value or annuity, then the next round.
+    ''' </summary>
+    Private Sub financeresult()
+        Dim i As Double = intt / 1200, months As Double = nyears * 12, rate As Double = interst / 100
+        liste("   -----------")
+        Select Case equation & ainttog
+            Case "mortgage", "amortize"
+                rent = If(i = 0, prin / months, prin * i / (1 - (1 + i) ^ -months)) : totalinterest = rent * months - prin
+                financeline("= ", rent, "  payment/mo.") : financeline("  ", totalinterest, "  total int.")
+            Case "maxloan"
+                maxloan2 = If(i = 0, rent * months, rent * (1 - (1 + i) ^ -months) / i) : totalinterest = rent * months - maxloan2
+                financeline("= ", maxloan2, "  max. loan") : maxloan3 = stump : financeline("  ", totalinterest, "  total int.")
+            Case "futurevalue"
+                FV = P0 * (1 + rate) ^ nyears : intgained = FV - P0
+                financeline("= ", FV, "  balance.") : financeline("  ", intgained, "  interest") : intgained2 = stump
+            Case "presentvalue"
+                P0 = FV / (1 + rate) ^ nyears : intgained = FV - P0
+                financeline("= ", P0, "  present value") : financeline("  ", intgained, "  interest")
+            Case "interestsinglevaluesingle"
+                interst = 100 * ((FV / P0) ^ (1 / nyears) - 1)
+                financeline("= ", interst, "%  int. rate/pd.", False)
+            Case "periodsinglevalue"
+                nyears = Math.Log(FV / P0) / Math.Log(1 + rate)
+                financeline("= ", nyears, "  periods", False)
+            Case "annuityfuture", "annuitypayment"
+                tablefactor = If(rate = 0, nyears, ((1 + rate) ^ nyears - 1) / rate)
+                If equation = "annuityfuture" Then FV = rent * tablefactor Else rent = FV / tablefactor
+                intgained = FV - rent * nyears
+                If equation = "annuityfuture" Then financeline("= ", FV, "  future value") Else financeline("= ", rent, "  deposit/pd.")
+                financeline("  ", intgained, "  interest")
+            Case "apresvalue", "amaxwithdrawal"
+                tablefactor = If(rate = 0, nyears, (1 - (1 + rate) ^ -nyears) / rate)
+                If equation = "apresvalue" Then P0 = WD * tablefactor Else WD = P0 / tablefactor
+                intgained = WD * nyears - P0
+                If equation = "apresvalue" Then financeline("= ", P0, "  present value") Else financeline("= ", WD, "  withdrawal/pd.")
+                financeline("  ", intgained, "  interest")
+            Case "interestannuityloaninterest"
+                intt = 1200 * solverate(False, rent, prin, months) : totalinterest = rent * months - prin
+                financeline("= ", intt, "%  an. int. rate", False) : financeline("  ", totalinterest, "  total int.")
+            Case "interestannuityloanperiod"
+                months = If(i = 0, prin / rent, -Math.Log(1 - prin * i / rent) / Math.Log(1 + i))
+                nyears = months / 12 : totalinterest = rent * months - prin
+                financeline("= ", nyears, "  years", False) : financeline("  ", months, "  payments", False) : financeline("  ", totalinterest, "  total int.")
+            Case "interestannuitypresent", "interestannuityfuture"
+                interst = 100 * solverate(ainttog = "future", If(ainttog = "future", rent, WD), If(ainttog = "future", FV, P0), nyears)
+                financeline("= ", interst, "%  int. rate/pd.", False)
+            Case "interestannuitypperiods"
+                nyears = If(rate = 0, P0 / WD, -Math.Log(1 - P0 * rate / WD) / Math.Log(1 + rate))
+                financeline("= ", nyears, "  periods", False)
+            Case "interestannuityfperiods"
+                nyears = If(rate = 0, FV / rent, Math.Log(1 + FV * rate / rent) / Math.Log(1 + rate))
+                financeline("= ", nyears, "  periods", False)
+        End Select
+        liste("")
+        If equation = "amortize" Then principal2 = prin : nextprompt("payment #", "k") : Exit Sub
+        Dim prompts(), codes(), fields(), labels() As String
+        financesteps(prompts, codes, fields, labels)
+        nextprompt(prompts(0), "P")
+    End Sub
+
+    ''' <summary>
+    ''' The interest, principal and balance of one payment of the loan, and the interest so far.
+    ''' </summary>
+    Private Sub amortizestep()
+        If Not acceptentry() Then Exit Sub
+        Dim i As Double = intt / 1200, months As Double = nyears * 12, value As Double = Val(Display.Text), paid As Double
+        If value <> Int(value) Or value < 1 Or value > months Or value > 32767 Then reenter() : Exit Sub
+        pn = value : principal2 = prin : totalinterest = 0
+        For ii = 1 To pn
+            intgained = principal2 * i : paid = rent - intgained
+            principal2 = principal2 - paid : totalinterest = totalinterest + intgained
+        Next
+        If pn = months Then principal2 = 0
+        liste("pmt # " & pn)
+        financeline("  ", intgained, "  interest") : financeline("  ", paid, "  principal")
+        financeline("  ", principal2, "  balance") : financeline("  ", totalinterest, "  int. to date")
+        liste("")
+        nextprompt("payment #", "k")
+    End Sub
 End Class
