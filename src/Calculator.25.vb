@@ -405,7 +405,7 @@ Partial Public Class Calculator
 		ainttog = dummy4
 		liste(dummy5)
 		
-		If dummy1 = "daysbetweendates" Or dummy1 = "dayofweek" Then liste("Precede all dates with '@'.")
+		If dummy1 = "daysbetweendates" Or dummy1 = "dayofweek" Or dummy1 = "bondprice" Then liste("Precede all dates with '@'.")
 		
 		' The equation must start with ":". Otherwise the menu is cleared and no input is taken.
 		If dummy1 = "givenYfindX" Then

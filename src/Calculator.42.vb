@@ -31,6 +31,12 @@ Partial Public Class Calculator
                 entergroup()
             Case "mortgage", "maxloan", "amortize", "futurevalue", "presentvalue", "interestsinglevalue", "periodsinglevalue", "annuityfuture", "annuitypayment", "apresvalue", "amaxwithdrawal", "interestannuity"
                 enterfinance()
+            Case "cashflow"
+                entercashflow()
+            Case "bondprice"
+                enterbond()
+            Case "depreciation"
+                enterdepreciation()
         End Select
         equal.Focus()
     End Sub
@@ -776,5 +782,237 @@ Partial Public Class Calculator
         financeline("  ", principal2, "  balance") : financeline("  ", totalinterest, "  int. to date")
         liste("")
         nextprompt("payment #", "k")
+    End Sub
+
+    ''' <summary>
+    ''' A prompt with its default in parentheses takes the default when ENTER finds it untouched.
+    ''' </summary>
+    Private Sub usedefault(ByVal prompt As String, ByVal value As String)
+        If Display.Text = prompt Then Display.Text = value
+    End Sub
+
+    ''' <summary>
+    ''' The net present value of the cash flows at a periodic rate, CF0 at period 0.
+    ''' </summary>
+    Private Function cashflowNPV(ByVal rate As Double) As Double
+        NPV = CF0
+        Return Val(calcNPV(Jvalue, rate))
+    End Function
+
+    ''' <summary>
+    ''' Net present value and IRR: the initial entry, cash flows with their repeats, then after "+"
+    ''' the NPV at each discount rate entered; ENTER on "Discount(%)" ends the round.
+    ''' </summary>
+    Private Sub entercashflow()
+        Select Case quad
+            Case "CF0"
+                If Not acceptentry() Then Exit Sub
+                CF0 = Trim(Display.Text)
+                ' The blank row holds the place of the IRR line.
+                liste("CF0  " & money(stump)) : liste(" ") : liste("")
+                nudge = 1
+                nextprompt("Cash Flow", "CFj")
+            Case "CFj"
+                If Not acceptentry() Then Exit Sub
+                Jvalue = Jvalue + 1
+                If Jvalue > UBound(Xinput) Then
+                    Do While checkexpected < Jvalue
+                        checkexpected = checkexpected * 2
+                    Loop
+                    ReDim Preserve Xinput(checkexpected) : ReDim Preserve Yinput(checkexpected)
+                End If
+                Xinput(Jvalue) = Trim(Display.Text)
+                nextprompt("Repeats (1)", "Nj")
+            Case "Nj"
+                usedefault("Repeats (1)", "1")
+                If Not acceptentry() Then Exit Sub
+                Dim value As Double = Val(Display.Text)
+                If value <> Int(value) Or value < 1 Or Sj + value > 32767 Then reenter() : Exit Sub
+                Yinput(Jvalue) = value : Sj = Sj + value
+                ' The IRR line and the blank are written again below the new flow.
+                If nudge = 1 Then rw = rw - 2
+                processnumber(Xinput(Jvalue))
+                liste("CF" & Jvalue & "  " & money(stump) & " x" & Yinput(Jvalue))
+                ' IRR: the rate where the NPV is 0, by bisection.
+                Dim lo As Double = -0.99, hi As Double = 1, middle As Double
+                Dim sign As Integer = Math.Sign(cashflowNPV(lo))
+                Do While Math.Sign(cashflowNPV(hi)) = sign And hi < 1000
+                    hi = hi * 2
+                Loop
+                If sign = 0 Or Math.Sign(cashflowNPV(hi)) = sign Then
+                    liste("IRR = none")
+                Else
+                    For k As Integer = 1 To 200
+                        middle = (lo + hi) / 2
+                        If Math.Sign(cashflowNPV(middle)) = sign Then lo = middle Else hi = middle
+                        If hi - lo < 0.000000000000001 Then Exit For
+                    Next
+                    processnumber(Str((lo + hi) / 2 * 100))
+                    liste("IRR = " & stump & "%")
+                End If
+                liste("") : nudge = 1
+                nextprompt("Cash Flow", "CFj")
+            Case "discount"
+                If Display.Text = "Discount(%)" Then
+                    liste("")
+                    Jvalue = 0 : Sj = 0 : NPV = "0" : CF0 = "" : Rediscount = 0 : lockout4 = 0 : nudge = 0 : listed = 0
+                    nextprompt("Init. Cash Flow", "CF0")
+                    Exit Sub
+                End If
+                If Not acceptentry() Then Exit Sub
+                If Val(Display.Text) <= -100 Then reenter() : Exit Sub
+                discountrate = Trim(Display.Text)
+                ' A cash flow whose repeats were never entered is left out.
+                If Jvalue > 0 AndAlso Yinput(Jvalue) = "" Then Jvalue = Jvalue - 1
+                remzero()
+                Dim shown As String = runnervalue
+                processnumber(Str(cashflowNPV(Val(discountrate) / 100)))
+                liste(Strings.Left(shown & "%" & Space(14), 14) & money(stump))
+                nextprompt("Discount(%)", "discount")
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' The price, accrued interest and durations of a bond from its settlement and redemption
+    ''' dates, coupon, yield, redemption value, coupons a year and day count.
+    ''' </summary>
+    Private Sub enterbond()
+        Dim t As String = ""
+        Select Case quad
+            Case "SDT"
+                If Not acceptdate("Sttlmnt Date", t) Then Exit Sub
+                SDT = t : liste("  settle  " & FormatDateTime(CDate(t), DateFormat.ShortDate))
+                nextprompt("Redmptn Date", "RDT")
+                Exit Sub
+            Case "RDT"
+                If Not acceptdate("Redmptn Date", t) Then Exit Sub
+                If CDate(t) <= CDate(SDT) Then liste("Redemption must follow settlement.") : nextprompt("Redmptn Date", "RDT") : Exit Sub
+                RDT = t : liste("  redemp. " & FormatDateTime(CDate(t), DateFormat.ShortDate))
+                nextprompt("Coupon Rate", "coupon")
+                Exit Sub
+            Case "RV"
+                usedefault("red.val.(100)", "100")
+            Case "CPY"
+                usedefault("Cpns/Yr(2)", "2")
+            Case "DC"
+                usedefault("DC 360/(365)", "365")
+        End Select
+        If Not acceptentry() Then Exit Sub
+        Dim value As Double = Val(Display.Text)
+        remzero()
+        Select Case quad
+            Case "coupon"
+                If value < 0 Then reenter() : Exit Sub
+                Coupon = runnervalue : liste("  " & runnervalue & "% coupon") : nextprompt("Yield", "yield")
+            Case "yield"
+                If value < 0 Then reenter() : Exit Sub
+                YLD = runnervalue : liste("  " & runnervalue & "% yield") : nextprompt("red.val.(100)", "RV")
+            Case "RV"
+                If value <= 0 Then reenter() : Exit Sub
+                RV = runnervalue : liste("  " & runnervalue & " red. value") : nextprompt("Cpns/Yr(2)", "CPY")
+            Case "CPY"
+                If Array.IndexOf(New Double() {1, 2, 3, 4, 6, 12}, value) < 0 Then reenter() : Exit Sub
+                CPY = value : liste("  " & CPY & " cpns/yr") : nextprompt("DC 360/(365)", "DC")
+            Case "DC"
+                If value <> 360 And value <> 365 Then reenter() : Exit Sub
+                DC = value : liste("  DC " & DC)
+                bondresult()
+                nextprompt("Sttlmnt Date", "SDT")
+        End Select
+    End Sub
+
+    Private Sub bondresult()
+        Dim m As Integer = 12 / Val(CPY), k As Integer = 1
+        ' The coupon dates run back from redemption; settlement falls after the k-th from the end.
+        Do While DateAdd("m", -k * m, CDate(RDT)) > CDate(SDT)
+            k = k + 1
+        Loop
+        BackCouponDate = DateAdd("m", -k * m, CDate(RDT)) : ForCouponDate = DateAdd("m", -(k - 1) * m, CDate(RDT))
+        NNN = k : sumMONTHS = k * m
+        If DC = "360" Then
+            AAA = Days360(CDate(BackCouponDate), CDate(SDT)) : CouponDays = 360 / Val(CPY) : DSC = CouponDays - AAA
+        Else
+            AAA = DateDiff("d", CDate(BackCouponDate), CDate(SDT)) : CouponDays = DateDiff("d", CDate(BackCouponDate), CDate(ForCouponDate))
+            DSC = DateDiff("d", CDate(SDT), CDate(ForCouponDate))
+        End If
+        Dim rate As Double = Val(YLD) / 100 / Val(CPY), cpn As Double = Val(Coupon) / Val(CPY), w As Double = DSC / CouponDays
+        Dim total, weighted, periods As Double
+        For coupons As Integer = 1 To NNN
+            periods = coupons - 1 + w
+            total = total + cpn / (1 + rate) ^ periods : weighted = weighted + cpn / (1 + rate) ^ periods * periods
+        Next
+        periods = NNN - 1 + w
+        Dim redemption As Double = Val(RV) / (1 + rate) ^ periods
+        weighted = weighted + redemption * periods
+        DVtot = total : RVV = redemption : DUR = weighted
+        AI = cpn * AAA / CouponDays
+        Price = total + redemption - AI
+        Duration = weighted / (total + redemption) / Val(CPY) : ModDur = Duration / (1 + rate)
+        FullYears = DateDiff("m", CDate(SDT), CDate(RDT)) \ 12
+        liste("   -----------")
+        processnumber(Str(Price)) : liste("= " & money(stump) & "  price")
+        processnumber(Str(AI)) : liste("  " & money(stump) & "  accr. int.")
+        processnumber(Str(total + redemption)) : liste("  " & money(stump) & "  full price")
+        processnumber(Str(Duration)) : liste("  " & stump & "  duration")
+        processnumber(Str(ModDur)) : liste("  " & stump & "  mod. dur.")
+        liste("")
+    End Sub
+
+    ''' <summary>
+    ''' Depreciation of an asset: cost, salvage, life (and the declining-balance factor), then the
+    ''' figures of each year asked for.
+    ''' </summary>
+    Private Sub enterdepreciation()
+        usedefault("Salvage (0)", "0")
+        usedefault("Factor (2)", "2")
+        If Not acceptentry() Then Exit Sub
+        Dim value As Double = Val(Display.Text)
+        Select Case quad
+            Case "cost"
+                If value <= 0 Then reenter() : Exit Sub
+                Cost = value : liste(money(stump) & "  cost") : nextprompt("Salvage (0)", "salvage")
+            Case "salvage"
+                If value < 0 Or value >= Val(Cost) Then reenter() : Exit Sub
+                Salvage = value : liste(money(stump) & "  salvage") : nextprompt("Life (Years)", "life")
+            Case "life"
+                If value <> Int(value) Or value < 1 Then reenter() : Exit Sub
+                Years = value : liste("  " & Years & " yrs life")
+                If ainttog = "decliningbalance" Or ainttog = "decbalvsl" Then nextprompt("Factor (2)", "factor") Else nextprompt("Year number", "year")
+            Case "factor"
+                If value <= 0 Then reenter() : Exit Sub
+                factor = value : liste("  " & factor & " factor") : nextprompt("Year number", "year")
+            Case "year"
+                If value <> Int(value) Or value < 1 Or value > Val(Years) Then reenter() : Exit Sub
+                Year = value
+                Dim life As Double = Val(Years), basis As Double = Val(Cost) - Val(Salvage), book As Double = Val(Cost)
+                Dim rate As Double = Val(factor) / life, yeardeprec As Double, straight As Boolean
+                sumdeprec = 0
+                For y As Integer = 1 To CInt(value)
+                    Select Case ainttog
+                        Case "SL"
+                            yeardeprec = basis / life
+                        Case "sumyears"
+                            yeardeprec = basis * (life - y + 1) / (life * (life + 1) / 2)
+                        Case Else
+                            deprec = book * rate : deprec2 = (book - Val(Salvage)) / (life - y + 1)
+                            ' DB vs. SL takes straight line from the first year it gives more.
+                            If ainttog = "decbalvsl" And deprec2 > deprec Then straight = True
+                            yeardeprec = Math.Max(0, Math.Min(If(straight, deprec2, deprec), book - Val(Salvage)))
+                    End Select
+                    book = book - yeardeprec : sumdeprec = sumdeprec + yeardeprec
+                Next
+                RbookV = Val(Cost) - sumdeprec : RdepV = basis - sumdeprec
+                liste("Year " & Year)
+                If ainttog = "decbalvsl" Then
+                    processnumber(Str(deprec)) : liste("  " & money(stump) & "  DB")
+                    processnumber(Str(deprec2)) : liste("  " & money(stump) & "  SL")
+                End If
+                processnumber(Str(yeardeprec)) : liste("  " & money(stump) & "  deprec.")
+                processnumber(Str(sumdeprec)) : liste("  " & money(stump) & "  accum.")
+                processnumber(Str(RbookV)) : liste("  " & money(stump) & "  book val.")
+                processnumber(Str(RdepV)) : liste("  " & money(stump) & "  remaining")
+                liste("")
+                nextprompt("Year number", "year")
+        End Select
     End Sub
 End Class
