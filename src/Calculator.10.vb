@@ -579,6 +579,7 @@ badfile:
         operation = ""
         preprint = 0
         random = 0
+        pii = 0
         blocker = 0
         FileClose()
         paramlist = ""

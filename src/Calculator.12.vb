@@ -134,7 +134,7 @@ Partial Public Class Calculator
                 ' point.
                 If Display.Text ^ 2 = 1 Then
                     If iACTIVE = 1 Or pACTIVE = 1 Then
-                        Display.Text = CStr(45)
+                        Display.Text = CStr(45 * Math.Sign(CDbl(Display.Text)))
                     Else
                         Display.Text = "value^2 = 1"
                         eror = 1
@@ -142,7 +142,9 @@ Partial Public Class Calculator
                     Exit Sub
                 End If
                 If Display.Text ^ 2 < 1 Then
-                    u = Display.Text
+                    ' The series runs on the half angle, tan(a/2) = u / (1 + sqrt(1 + u^2)), which
+                    ' stays below 0.42, so it converges quickly also near +-1.
+                    u = Display.Text / (1 + Math.Sqrt(1 + Display.Text ^ 2))
                     triganswer = u
                     i = 3
                     k = 2
@@ -159,12 +161,13 @@ Partial Public Class Calculator
                     Loop 
                     
                     Display.Text = Str(triganswer)
-                    Display.Text = CStr(CDbl(Display.Text) * 180 / Math.PI)
+                    Display.Text = CStr(2 * CDbl(Display.Text) * 180 / Math.PI)
                 Else
-                    ' For |u| > 1 this uses pi/2 - 1/u + 1/(3u^3) - ..., which converges in powers
-                    ' of 1/u.
-                    u = Display.Text
-                    triganswer = Math.PI / 2
+                    ' For |u| > 1 this uses +-pi/2 - 1/u + 1/(3u^3) - ..., which converges in powers
+                    ' of 1/u; the sign of u picks +-pi/2. It runs on the half angle as above, with u
+                    ' standing for 1 / tan(b/2), b the angle of 1/u, and the result is doubled.
+                    u = Display.Text * (1 + Math.Sqrt(1 + Display.Text ^ -2))
+                    triganswer = Math.Sign(u) * Math.PI / 4
                     i = 1
                     k = 2
                     v = 0.5
@@ -178,7 +181,7 @@ Partial Public Class Calculator
                     Loop 
                     
                     Display.Text = Str(triganswer)
-                    Display.Text = CStr(CDbl(Display.Text) * 180 / Math.PI)
+                    Display.Text = CStr(2 * CDbl(Display.Text) * 180 / Math.PI)
                     
                     degback = 1
                 End If

@@ -81,7 +81,7 @@ Partial Public Class Calculator
         months(10) = 31
         months(11) = 30
         months(12) = 31
-        For i = 1 To 10
+        For i = 0 To 10
             memcolor(i) = "dec"
         Next
 

@@ -57,6 +57,8 @@ Partial Public Class Calculator
                 wiidth = Len(Display.Text)
                 e1 = 0
                 valKP = Asc(e.KeyChar)
+                ' eKC holds back only the Backspace's own KeyPress, not a key typed after it.
+                If valKP <> 8 Then eKC = 0
 
                 '*********determines if sign is allowed to be
                 'input

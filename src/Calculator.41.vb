@@ -263,15 +263,15 @@ Partial Public Class Calculator
                 POLtheta = Str(CDbl(image1) / CDbl(real3))
             End If
         Else
-            ' With a zero real part the magnitude is the imaginary part and the angle is fixed at
-            ' 90 or -90.
+            ' With a zero real part the magnitude is the size of the imaginary part and the angle
+            ' is fixed at 90 or -90.
             zz = image1
             If CDbl(zz) > 0 Then
                 Trigfunc = "90"
             Else
                 Trigfunc = "-90"
             End If
-            RECtoPOL = CStr(zz) + " \ " + Trigfunc
+            RECtoPOL = CStr(Math.Abs(CDbl(zz))) + " \ " + Trigfunc
             Exit Function
         End If
         '***deals with 3rd, 4th quadrants
@@ -292,8 +292,8 @@ Partial Public Class Calculator
             ' The magnitude is found as imaginary part / sin(angle in degrees).
             zz = Trim(Str(CDbl(image1) / Math.Sin(CDbl(Trigfunc) * Math.PI / 180)))
         Else
-            liste("division by zero.")
-            eror = 1 : Exit Function
+            ' With no imaginary part the magnitude is the real part itself.
+            zz = real3
         End If
         preprint = 0
         RECtoPOL = CStr(zz) & " \ " & CStr(Trigfunc)

@@ -344,7 +344,8 @@ Partial Public Class Calculator
 			End If
 			If BASEset.Text <> "dec" Then Exit Sub
 			If eror <> 0 Then Exit Sub
-			If Label4.Text = "Currency" Then ChkCurrency_Click(abcd, efgh) ' SUSPEND CURRENCY
+			' SUSPEND CURRENCY: a sum already begun goes on in Real, which keeps its own first number.
+			If Label4.Text = "Currency" Then ChkCurrency_Click(abcd, efgh) : firstnumber = firstnumberc
 			fixdecimal_Click()
 			' A constant is inserted only when no number is being typed.
 			If digitcount = 0 Then

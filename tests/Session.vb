@@ -91,8 +91,18 @@ Public Class Session
     Public Sub Type(ByVal text As String)
         Dim onKeyPress = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         For Each ch In text
+            ' Backspace is a key of its own before it is a character.
+            If ch = vbBack Then GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Calc, {New KeyEventArgs(Keys.Back)})
             onKeyPress.Invoke(Calc, {New KeyPressEventArgs(ch)})
         Next
+    End Sub
+
+    ''' <summary>Scrolls the trigonometric key to the named function and presses it.</summary>
+    Public Sub Trig(ByVal name As String)
+        Do While Calc.trigfunction.Text <> name
+            Press(Calc.trigonometry)
+        Loop
+        Press(Calc.trigfunction)
     End Sub
 
     Public ReadOnly Property Tape As String()
