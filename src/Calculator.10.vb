@@ -53,8 +53,8 @@ Partial Public Class Calculator
             ' Capacity doubles each time etotal reaches chck: 2, 4, 8 and so on.
             If etotal = chck Then
                 chck = chck * 2
-                ReDim Preserve entries(check)
-                ReDim Preserve labels(check)
+                ReDim Preserve entries(chck)
+                ReDim Preserve labels(chck)
             End If
             findposition = 0
             ' With no operation pending, % adds a pie-chart slice. The line splits at its first
@@ -133,7 +133,7 @@ Partial Public Class Calculator
         PrintLine(2, "Tape from ...")
         PrintLine(2, plabel)
         PrintLine(2, "''''''''''''''''''''''''''")
-        For i = 0 To rw
+        For i = 0 To rw - 1
             ' The comma swap writes back into tapelist itself, so the tape keeps semicolons after
             ' saving.
             If findpos2(tapelist(i), ",") <> 0 Then tapelist(i) = replacechar(tapelist(i), ",", ";")

@@ -200,9 +200,8 @@ Partial Public Class Calculator
             Case "tanh"
                 Display.Text = CStr((Math.Exp((Display.Text)) - Math.Exp((-1 * Display.Text))) / (Math.Exp((Display.Text)) + Math.Exp((-1 * Display.Text))))
             Case "csh-1"
-                ' The arccosh expansion is ln(2u) - 1/(4u^2) - 3/(32u^4) - ..., and it needs u^2 >
-                ' 1.
-                If Display.Text ^ 2 > 1 Then
+                ' The arccosh expansion is ln(2u) - 1/(4u^2) - 3/(32u^4) - ..., and it needs u > 1.
+                If Display.Text > 1 Then
                     u = Display.Text
                     triganswer = Math.Log(2 * u)
                     i = 2
@@ -265,9 +264,10 @@ Partial Public Class Calculator
                     
                 Else
                     ' For large |u| the expansion is ln(2u) + 1/(4u^2) - 3/(32u^4). Here k starts
-                    ' at 3, so the first correction is added.
-                    u = Display.Text
-                    triganswer = Math.Log(2 * Display.Text)
+                    ' at 3, so the first correction is added. It runs on |u|, and the sign is put
+                    ' back after: arcsinh is odd.
+                    u = Math.Abs(CDbl(Display.Text))
+                    triganswer = Math.Log(2 * u)
                     i = 2
                     k = 3
                     v = 0.5
@@ -289,7 +289,7 @@ Partial Public Class Calculator
                         k = k + 1
                     Loop 
                     
-                    Display.Text = Str(triganswer)
+                    Display.Text = Str(Math.Sign(CDbl(Display.Text)) * triganswer)
                 End If
             Case "tnh-1"
                 If Display.Text ^ 2 < 1 Then

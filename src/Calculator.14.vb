@@ -333,11 +333,11 @@ randy:
             End If
         Next
 
-        ' If the rename of "ptc data.txt" fails for any reason, the jump to badfile skips writing
-        ' the new file.
+        ' An earlier "ptc data.txt" keeps its dated name h. If that rename fails for any reason,
+        ' the jump to badfile skips writing the new file.
         On Error GoTo badfile
 
-        Rename(spath & "ptc data.txt", spath & h)
+        If System.IO.File.Exists(spath & "ptc data.txt") Then Rename(spath & "ptc data.txt", spath & h)
         On Error GoTo 0
         FileOpen(1, spath & "ptc data.txt", OpenMode.Output)
 

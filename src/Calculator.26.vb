@@ -38,6 +38,7 @@ Partial Public Class Calculator
         ' The key must be exactly as long as the registration number, or the copy is treated as
         ' unregistered and shut down.
         If namlength <> Len(RegisterKEY) Then
+            registration = False
             liste("No Registration.")
             shutdown("false")
         Else

@@ -272,13 +272,12 @@ loaderror:
     ''' row is larger, because rows start at 1.
     ''' </summary>
     Sub pivotmatrix(ByVal matrix, ByVal kik)
-        switches = 0
         maxrow = 0
         maxvalue = Math.Abs(Val(matrix(kik, kik)))
         For iii = kik + 1 To Mrows
             If Math.Abs(Val(matrix(iii, kik))) > maxvalue Then
                 maxrow = iii
-                maxvalue = Val(matrix(iii, kik))
+                maxvalue = Math.Abs(Val(matrix(iii, kik)))
             End If
         Next
         If maxrow <> 0 Then
@@ -350,9 +349,9 @@ loaderror:
             sumnormm = 0
             For kkk = 1 To col
                 If rowcol = "row" Then
-                    sumnormm += Math.Abs(matrix(iii, kkk))
+                    sumnormm += Math.Abs(Val(matrix(iii, kkk)))
                 Else
-                    sumnormm += Math.Abs(matrix(kkk, iii))
+                    sumnormm += Math.Abs(Val(matrix(kkk, iii)))
                 End If
             Next
             If sumnormm > resultingnumber Then

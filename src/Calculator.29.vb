@@ -184,7 +184,9 @@ Partial Public Class Calculator
 
 
                         ' Only the augmented form is pivoted before elimination. A plain
-                        ' square matrix is eliminated without pivoting.
+                        ' square matrix is eliminated without pivoting. The row swaps of the
+                        ' whole elimination set the determinant's sign.
+                        switches = 0
                         If Mcols = (Mrows + 1) Then
                             For kik = 1 To Mrows - 1
                                 pivotmatrix(matrix, kik)
@@ -327,10 +329,10 @@ Partial Public Class Calculator
                         Dim colorig As Double = sumnorm(matrix, "col")
                         Dim colinv As Double = sumnorm(invrse, "col")
 
-                        processnumber(determinant)
+                        processnumber(Str(determinant))
                         liste("Determinant= " & stump)
 
-                        processnumber(trace)
+                        processnumber(Str(trace))
                         liste("Trace= " & stump)
                         processnumber(Str(colorig * colinv))
                         liste("condCOL= " & stump)

@@ -40,6 +40,8 @@ Partial Public Class Calculator
         If lockouta = 0 Then
 
             lockouta = 1
+            ' A new fit sizes its arrays again for its own parameters.
+            soslock = 0
             dl = 0
             'If function is user-defined then ...
             If myfunction = "" Then
@@ -272,8 +274,6 @@ Partial Public Class Calculator
                                 dataY(k) = Trim(VB.Right(inputfromfile, dl - findposition))
 
                                 NOline = 1
-                                displayXYinput(dataX(k), dataY(k))
-                                totalxy = totalxy + Val(dataY(k))
 
                             Else 'If there is no data separator then ...
 
@@ -282,8 +282,6 @@ Partial Public Class Calculator
                                 Input(1, dataX(k))
                                 Input(1, dataY(k))
                                 NOline = 1
-                                displayXYinput(dataX(k), dataY(k))
-                                totalxy = totalxy + Val(dataY(k))
 
                             End If
 
@@ -293,6 +291,8 @@ Partial Public Class Calculator
                                 FileClose(1)
                                 Exit Sub
                             End If
+                            displayXYinput(dataX(k), dataY(k))
+                            totalxy = totalxy + Val(dataY(k))
 
                             ' Only negative values are refused, so an x of 0 for the log
                             ' functions, or a y of 0 for exponen, passes.

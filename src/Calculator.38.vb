@@ -133,9 +133,10 @@ Partial Public Class Calculator
         If yvalue < ymin Then ymin = yvalue
         elements += 1
         ' The arrays are written at index elements after the increment. Their bound doubles
-        ' whenever the count reaches check2, so that write stays inside the arrays.
-        If elements = check2 Then
-            check2 *= 2
+        ' until it passes the count, which other plots also advance, so that write stays
+        ' inside the arrays.
+        If elements >= check2 Then
+            Do While elements >= check2 : check2 *= 2 : Loop
             ReDim Preserve Ypoint(check2), Xpoint(check2)
         End If
         Xpoint(elements) = xvalue
@@ -221,9 +222,12 @@ Partial Public Class Calculator
                 findposition = 0
                 findposition = findpos2(rrr, " ")
                 If findposition = 0 Then findposition = findpos2(rrr, ControlChars.Tab)
-                If findposition <> 0 Then line_count = Len(rrr)
-                xvalue = CDbl(Trim(Strings.Left(rrr, findposition - 1)))
-                yvalue = CDbl(Trim(Strings.Right(rrr, line_count - findposition)))
+                ' As in the first pass, a line with neither separator keeps the previous values.
+                If findposition <> 0 Then
+                    line_count = Len(rrr)
+                    xvalue = CDbl(Trim(Strings.Left(rrr, findposition - 1)))
+                    yvalue = CDbl(Trim(Strings.Right(rrr, line_count - findposition)))
+                End If
                 If ok = 0 Then
                     ok = 1
                     ' Maps a value into pixels. With Xcorr 2, xmin 0 and xmax 10, x = 5 gives 2 +

@@ -164,7 +164,7 @@ Partial Public Class Calculator
         ' Index 0 is never filled.
         If bars = check2 Then
             check2 *= 2
-            ReDim Preserve Ypoint(check2)
+            ReDim Preserve Ypoint(check2), Xpoint(check2)
         End If
         Ypoint(bars) = entry
         Ysum += entry

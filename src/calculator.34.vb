@@ -71,6 +71,7 @@ Partial Public Class Calculator
 				x1x1 = Display.Text
 			Else
 				Display.Text = "input X"
+				lockout2 = 1
 				operationexecute = 1
 				decimalcount = 0
 				digitcount = 0

@@ -74,4 +74,129 @@ Public Class MendTests
             Assert.Equal("rent", s.Tape.Last())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub InverseTrigBelowMinusOne()
+        Using s As New Session()
+            s.Key("-2") : s.Trig("tan-1")
+            Assert.StartsWith("-63.43", s.Calc.Display.Text)
+            s.Press(s.Calc.clear)
+            s.Key("-2") : s.Trig("snh-1")
+            Assert.StartsWith("-1.443", s.Calc.Display.Text)
+            s.Press(s.Calc.clear)
+            s.Key("-2") : s.Trig("csh-1")
+            Assert.Equal("value^2 < 1", s.Calc.Display.Text)
+        End Using
+    End Sub
+
+    ''' <summary>A data file in the session's folder, one line a row.</summary>
+    Private Sub Data(ByVal s As Session, ByVal name As String, ParamArray rows() As String)
+        File.WriteAllLines(Path.Combine(s.Folder, name), rows)
+    End Sub
+
+    ''' <summary>Types a curve-fit formula and runs the fit on the file, one iteration.</summary>
+    Private Sub Fit(ByVal s As Session, ByVal formula As String, ByVal file As String)
+        s.Type(formula)
+        Do
+            s.Press(s.Calc.FunctionSender)
+        Loop Until s.Calc.Display.Text.StartsWith("Iteration")
+        s.Key("1") : s.Press(s.Calc.FunctionSender)
+        s.OnFileDialog(file)
+        s.Press(s.Calc.FunctionSender)
+    End Sub
+
+    <Fact>
+    Public Sub StatisticsThenRegressionAndASecondCurveFit()
+        Using s As New Session()
+            s.Press(s.Calc.mean)
+            s.Key("2") : s.Press(s.Calc.plus) : s.Key("4") : s.Press(s.Calc.plus) : s.Key("6") : s.Press(s.Calc.equal)
+            s.Press(s.Calc.clear, s.Calc.regression)
+            For Each point In {({"1", "2"}), ({"2", "4"}), ({"3", "6"})}
+                s.Key(point(0)) : s.Press(s.Calc.regression) : s.Key(point(1)) : s.Press(s.Calc.regression)
+            Next
+            Assert.Contains("m= 2   b= 0", s.Tape)
+            s.Press(s.Calc.clear)
+            Data(s, "fit.txt", "1 3", "2 5", "3 7", "4 9")
+            Fit(s, ":A*x+B=", "fit.txt")
+            Fit(s, ":A*x^2+B*x+C=", "fit.txt")
+            Assert.Contains("Iterations= 1", s.Tape)
+            Assert.StartsWith("C =", s.Tape.Reverse().First(Function(l) l.StartsWith("C =") Or l.StartsWith("B =")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UserFunctionAsksForXAgain()
+        Using s As New Session()
+            s.Type(":x^2=")
+            s.Press(s.Calc.FunctionSender, s.Calc.FunctionSender)
+            Assert.Equal("input X", s.Calc.Display.Text)
+            s.Key("3") : s.Press(s.Calc.FunctionSender)
+            Assert.Equal({"x =3", "y = $ 9.00"}, s.Tape.Skip(s.Tape.Length - 2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MatrixDeterminantWithRowSwaps()
+        Using s As New Session()
+            Data(s, "m.txt", "1 1 1 6", "0 2 5 -4", "2 5 -1 27")
+            s.OnFileDialog("m.txt")
+            s.Calc.LoadMatrix.PerformClick()
+            Assert.Contains("Determinant= -21", s.Tape)
+            Assert.Equal({"1.  5     0", "2.  3     0", "3.  -2     0"}, s.Tape.SkipWhile(Function(l) Not l.StartsWith("Rt#  Value")).Skip(2).Take(3))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TapeMemoryAndDataFiles()
+        Using s As New Session()
+            ' Eleven rows on the tape: the trial lines and seven labels.
+            For Each label In {"a", "b", "c", "d", "e", "f", "g"}
+                s.Type(label) : s.Press(s.Calc.labelcmd, s.Calc.clear)
+            Next
+            s.Press(s.Calc.Savetape)
+            Dim saved = File.ReadAllLines(Path.Combine(s.Folder, "tapelist.txt"))
+            Assert.Equal(3 + 11, saved.Length)
+            Assert.Equal("g", saved.Last())
+
+            s.Calc.SaveMemory.PerformClick()
+            Assert.True(File.Exists(Path.Combine(s.Folder, "ptc data.txt")))
+            s.Calc.SaveMemory.PerformClick()
+            Assert.Single(Directory.GetFiles(s.Folder, "Memory-*.txt"))
+
+            ' A refused curve-fit file is closed, so the loads after it work.
+            Data(s, "bad.txt", "1 3", "2 x")
+            Fit(s, ":A*x+B=", "bad.txt")
+            Assert.Equal("bad data k=2", s.Calc.Display.Text)
+            Data(s, "xy.txt", "1 2", "3", "4 5")
+            For pass = 1 To 2
+                s.OnFileDialog("xy.txt")
+                s.Calc.DisplayData.PerformClick()
+            Next
+            Assert.Equal(2, s.Tape.Count(Function(l) l = "Dataset shown as XY plot."))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PieChartTakesElevenSlices()
+        Using s As New Session()
+            For slice = 1 To 11
+                s.Type("s" & slice & " " & slice & "%")
+            Next
+            Assert.Contains("s11", String.Join(" ", s.Tape))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationCodeOfTheWrongLengthIsRefused()
+        Using s As New Session()
+            s.OnDialog(Of PapertapeCalculator.registerblock)(Sub(d)
+                                                                 d.NameBox.Text = "Jane Smith"
+                                                                 d.CodeBox.Text = "ABC"
+                                                                 d.Register.PerformClick()
+                                                             End Sub)
+            s.Calc.Register.PerformClick()
+            Assert.Equal("Check code.", s.Calc.Display.Text)
+            Assert.Equal({"No Registration.", "No Registration.", "Check name and code."}, s.Tape.Skip(s.Tape.Length - 3))
+        End Using
+    End Sub
 End Class
