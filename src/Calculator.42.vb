@@ -71,6 +71,15 @@ Partial Public Class Calculator
     End Function
 
     ''' <summary>
+    ''' One tape line: the prefix, the value as the tape rounds it (an amount in the money format),
+    ''' then the label.
+    ''' </summary>
+    Private Sub valueline(ByVal prefix As String, ByVal value As Double, ByVal label As String, Optional ByVal amount As Boolean = True)
+        processnumber(Str(value))
+        If amount Then liste(prefix & money(stump) & label) Else liste(prefix & stump & label)
+    End Sub
+
+    ''' <summary>
     ''' The coefficients a, b, c (and d) of aX^2 + bX + c = 0 or aX^3 + bX^2 + cX + d = 0, then the
     ''' roots.
     ''' </summary>
@@ -183,8 +192,7 @@ Partial Public Class Calculator
                 Next
                 ' J of -n is (-1)^n times J of n.
                 If Val(qda) < 0 And order Mod 2 = 1 Then JJJ = -JJJ
-                processnumber(Str(JJJ))
-                liste("------------") : liste("J" & Val(qda) & "= " & stump) : liste("")
+                liste("------------") : valueline("J" & Val(qda) & "= ", JJJ, "", False) : liste("")
                 nextprompt("input n (0)", "n")
         End Select
     End Sub
@@ -204,8 +212,7 @@ Partial Public Class Calculator
                 nextprompt("input X", "x")
             Case "linex"
                 liste("X= " & stump)
-                processnumber(Str(linevalue(Val(qda), Val(qdb), value)))
-                liste("Y= " & stump) : liste("")
+                valueline("Y= ", linevalue(Val(qda), Val(qdb), value), "", False) : liste("")
                 nextprompt("input X", "x")
             Case "planem"
                 qda = Trim(Display.Text) : liste("m1= " & stump) : nextprompt("Input slope 2", "m2")
@@ -217,8 +224,7 @@ Partial Public Class Calculator
                 qdd = Trim(Display.Text) : liste("X= " & stump) : nextprompt("input Y", "y")
             Case "planey"
                 liste("Y= " & stump)
-                processnumber(Str(Val(qda) * Val(qdd) + Val(qdb) * value + Val(qdc)))
-                liste("Z= " & stump) : liste("")
+                valueline("Z= ", Val(qda) * Val(qdd) + Val(qdb) * value + Val(qdc), "", False) : liste("")
                 nextprompt("input X", "x")
         End Select
     End Sub
@@ -348,7 +354,7 @@ Partial Public Class Calculator
         If qda = "" Then
             liste("No unknown.")
         Else
-            processnumber(Str(answer)) : liste(qda & "= " & stump & " " & qde)
+            valueline(qda & "= ", answer, " " & qde, False)
         End If
         liste("")
         qda = "" : qde = "" : p = 0 : vol = 0 : moles = 0 : temp = 0
@@ -458,8 +464,7 @@ Partial Public Class Calculator
                 Next
                 divbyzero2 = 0 : ebox.Visible = False
                 area = Xwidth / 3 * sum
-                processnumber(Str(area))
-                liste("------------") : liste("Area= " & stump)
+                liste("------------") : valueline("Area= ", area, "", False)
                 If slashes <> "" Then liste("Div/0= " & slashes) : slashes = ""
                 liste("")
                 nextprompt("X (lower limit)", "x1")
@@ -610,14 +615,6 @@ Partial Public Class Calculator
     End Sub
 
     ''' <summary>
-    ''' One tape line: an amount in the money format after the prefix, or a rate or count.
-    ''' </summary>
-    Private Sub financeline(ByVal prefix As String, ByVal value As Double, ByVal label As String, Optional ByVal amount As Boolean = True)
-        processnumber(Str(value))
-        If amount Then liste(prefix & money(stump) & label) Else liste(prefix & stump & label)
-    End Sub
-
-    ''' <summary>
     ''' Loans, single values and annuities: three values, then the result; amortization then gives
     ''' the figures of each payment asked for.
     ''' </summary>
@@ -642,14 +639,14 @@ Partial Public Class Calculator
             If boundbroken() Then Exit Sub
             ' The refused value leaves the tape.
             rw = rw - 1
-            financeline("", value, labels(1)) : financeline("  ", financefield(fields(2)), labels(2), False)
+            valueline("", value, labels(1)) : valueline("  ", financefield(fields(2)), labels(2), False)
             financeresult() : Exit Sub
         End If
         setfinancefield(fields(stepno), value)
         If stepno = 2 And equation = "periodsinglevalue" And value = 0 Then reenter() : Exit Sub
         If stepno = 2 And equation = "interestannuity" AndAlso boundbroken() Then Exit Sub
         Dim amount As Boolean = labels(stepno).StartsWith("  ")
-        financeline(If(amount, "", "  "), value, labels(stepno), amount)
+        valueline(If(amount, "", "  "), value, labels(stepno), amount)
         If stepno < 2 Then nextprompt(prompts(stepno + 1), codes(stepno + 1)) : Exit Sub
         financeresult()
     End Sub
@@ -712,50 +709,50 @@ Partial Public Class Calculator
         Select Case equation & ainttog
             Case "mortgage", "amortize"
                 rent = If(i = 0, prin / months, prin * i / (1 - (1 + i) ^ -months)) : totalinterest = rent * months - prin
-                financeline("= ", rent, "  payment/mo.") : financeline("  ", totalinterest, "  total int.")
+                valueline("= ", rent, "  payment/mo.") : valueline("  ", totalinterest, "  total int.")
             Case "maxloan"
                 maxloan2 = If(i = 0, rent * months, rent * (1 - (1 + i) ^ -months) / i) : totalinterest = rent * months - maxloan2
-                financeline("= ", maxloan2, "  max. loan") : maxloan3 = stump : financeline("  ", totalinterest, "  total int.")
+                valueline("= ", maxloan2, "  max. loan") : maxloan3 = stump : valueline("  ", totalinterest, "  total int.")
             Case "futurevalue"
                 FV = P0 * (1 + rate) ^ nyears : intgained = FV - P0
-                financeline("= ", FV, "  balance.") : financeline("  ", intgained, "  interest") : intgained2 = stump
+                valueline("= ", FV, "  balance.") : valueline("  ", intgained, "  interest") : intgained2 = stump
             Case "presentvalue"
                 P0 = FV / (1 + rate) ^ nyears : intgained = FV - P0
-                financeline("= ", P0, "  present value") : financeline("  ", intgained, "  interest")
+                valueline("= ", P0, "  present value") : valueline("  ", intgained, "  interest")
             Case "interestsinglevaluesingle"
                 interst = 100 * ((FV / P0) ^ (1 / nyears) - 1)
-                financeline("= ", interst, "%  int. rate/pd.", False)
+                valueline("= ", interst, "%  int. rate/pd.", False)
             Case "periodsinglevalue"
                 nyears = Math.Log(FV / P0) / Math.Log(1 + rate)
-                financeline("= ", nyears, "  periods", False)
+                valueline("= ", nyears, "  periods", False)
             Case "annuityfuture", "annuitypayment"
                 tablefactor = If(rate = 0, nyears, ((1 + rate) ^ nyears - 1) / rate)
                 If equation = "annuityfuture" Then FV = rent * tablefactor Else rent = FV / tablefactor
                 intgained = FV - rent * nyears
-                If equation = "annuityfuture" Then financeline("= ", FV, "  future value") Else financeline("= ", rent, "  deposit/pd.")
-                financeline("  ", intgained, "  interest")
+                If equation = "annuityfuture" Then valueline("= ", FV, "  future value") Else valueline("= ", rent, "  deposit/pd.")
+                valueline("  ", intgained, "  interest")
             Case "apresvalue", "amaxwithdrawal"
                 tablefactor = If(rate = 0, nyears, (1 - (1 + rate) ^ -nyears) / rate)
                 If equation = "apresvalue" Then P0 = WD * tablefactor Else WD = P0 / tablefactor
                 intgained = WD * nyears - P0
-                If equation = "apresvalue" Then financeline("= ", P0, "  present value") Else financeline("= ", WD, "  withdrawal/pd.")
-                financeline("  ", intgained, "  interest")
+                If equation = "apresvalue" Then valueline("= ", P0, "  present value") Else valueline("= ", WD, "  withdrawal/pd.")
+                valueline("  ", intgained, "  interest")
             Case "interestannuityloaninterest"
                 intt = 1200 * solverate(False, rent, prin, months) : totalinterest = rent * months - prin
-                financeline("= ", intt, "%  an. int. rate", False) : financeline("  ", totalinterest, "  total int.")
+                valueline("= ", intt, "%  an. int. rate", False) : valueline("  ", totalinterest, "  total int.")
             Case "interestannuityloanperiod"
                 months = If(i = 0, prin / rent, -Math.Log(1 - prin * i / rent) / Math.Log(1 + i))
                 nyears = months / 12 : totalinterest = rent * months - prin
-                financeline("= ", nyears, "  years", False) : financeline("  ", months, "  payments", False) : financeline("  ", totalinterest, "  total int.")
+                valueline("= ", nyears, "  years", False) : valueline("  ", months, "  payments", False) : valueline("  ", totalinterest, "  total int.")
             Case "interestannuitypresent", "interestannuityfuture"
                 interst = 100 * solverate(ainttog = "future", If(ainttog = "future", rent, WD), If(ainttog = "future", FV, P0), nyears)
-                financeline("= ", interst, "%  int. rate/pd.", False)
+                valueline("= ", interst, "%  int. rate/pd.", False)
             Case "interestannuitypperiods"
                 nyears = If(rate = 0, P0 / WD, -Math.Log(1 - P0 * rate / WD) / Math.Log(1 + rate))
-                financeline("= ", nyears, "  periods", False)
+                valueline("= ", nyears, "  periods", False)
             Case "interestannuityfperiods"
                 nyears = If(rate = 0, FV / rent, Math.Log(1 + FV * rate / rent) / Math.Log(1 + rate))
-                financeline("= ", nyears, "  periods", False)
+                valueline("= ", nyears, "  periods", False)
         End Select
         liste("")
         If equation = "amortize" Then principal2 = prin : nextprompt("payment #", "k") : Exit Sub
@@ -778,8 +775,8 @@ Partial Public Class Calculator
         Next
         If pn = months Then principal2 = 0
         liste("pmt # " & pn)
-        financeline("  ", intgained, "  interest") : financeline("  ", paid, "  principal")
-        financeline("  ", principal2, "  balance") : financeline("  ", totalinterest, "  int. to date")
+        valueline("  ", intgained, "  interest") : valueline("  ", paid, "  principal")
+        valueline("  ", principal2, "  balance") : valueline("  ", totalinterest, "  int. to date")
         liste("")
         nextprompt("payment #", "k")
     End Sub
@@ -950,11 +947,8 @@ Partial Public Class Calculator
         Duration = weighted / (total + redemption) / Val(CPY) : ModDur = Duration / (1 + rate)
         FullYears = DateDiff("m", CDate(SDT), CDate(RDT)) \ 12
         liste("   -----------")
-        processnumber(Str(Price)) : liste("= " & money(stump) & "  price")
-        processnumber(Str(AI)) : liste("  " & money(stump) & "  accr. int.")
-        processnumber(Str(total + redemption)) : liste("  " & money(stump) & "  full price")
-        processnumber(Str(Duration)) : liste("  " & stump & "  duration")
-        processnumber(Str(ModDur)) : liste("  " & stump & "  mod. dur.")
+        valueline("= ", Price, "  price") : valueline("  ", AI, "  accr. int.") : valueline("  ", total + redemption, "  full price")
+        valueline("  ", Duration, "  duration", False) : valueline("  ", ModDur, "  mod. dur.", False)
         liste("")
     End Sub
 
@@ -1004,13 +998,10 @@ Partial Public Class Calculator
                 RbookV = Val(Cost) - sumdeprec : RdepV = basis - sumdeprec
                 liste("Year " & Year)
                 If ainttog = "decbalvsl" Then
-                    processnumber(Str(deprec)) : liste("  " & money(stump) & "  DB")
-                    processnumber(Str(deprec2)) : liste("  " & money(stump) & "  SL")
+                    valueline("  ", deprec, "  DB") : valueline("  ", deprec2, "  SL")
                 End If
-                processnumber(Str(yeardeprec)) : liste("  " & money(stump) & "  deprec.")
-                processnumber(Str(sumdeprec)) : liste("  " & money(stump) & "  accum.")
-                processnumber(Str(RbookV)) : liste("  " & money(stump) & "  book val.")
-                processnumber(Str(RdepV)) : liste("  " & money(stump) & "  remaining")
+                valueline("  ", yeardeprec, "  deprec.") : valueline("  ", sumdeprec, "  accum.")
+                valueline("  ", RbookV, "  book val.") : valueline("  ", RdepV, "  remaining")
                 liste("")
                 nextprompt("Year number", "year")
         End Select
