@@ -680,16 +680,24 @@ Partial Public Class Calculator
     ''' bisection, as its present value falls and its future value rises with the rate.
     ''' </summary>
     Private Function solverate(ByVal future As Boolean, ByVal payment As Double, ByVal target As Double, ByVal periods As Double) As Double
-        Dim lo As Double = 0.0000000001, hi As Double = 1, middle As Double
         ' At a rate of 0 the annuity is worth the sum of its payments: at the bound itself the rate is 0.
         Dim sign As Integer = Math.Sign(payment * periods - target)
         If sign = 0 Or (future And sign > 0) Or (Not future And sign < 0) Then Return 0
-        Do While Math.Sign(annuitygap(future, hi, payment, target, periods)) = sign And hi < 1000000
+        Return bisect(Function(rate) annuitygap(future, rate, payment, target, periods), 0.0000000001, 1, 1000000, sign)
+    End Function
+
+    ''' <summary>
+    ''' The root of f above lo, where f has the given sign: the upper end doubles from hi up to the
+    ''' limit until f changes sign there, then the bracket is halved. NaN when f never changes sign.
+    ''' </summary>
+    Private Function bisect(ByVal f As Func(Of Double, Double), ByVal lo As Double, ByVal hi As Double, ByVal limit As Double, ByVal sign As Integer) As Double
+        Do While Math.Sign(f(hi)) = sign And hi < limit
             hi = hi * 2
         Loop
+        If Math.Sign(f(hi)) = sign Then Return Double.NaN
         For k As Integer = 1 To 200
-            middle = (lo + hi) / 2
-            If Math.Sign(annuitygap(future, middle, payment, target, periods)) = sign Then lo = middle Else hi = middle
+            Dim middle As Double = (lo + hi) / 2
+            If Math.Sign(f(middle)) = sign Then lo = middle Else hi = middle
             If hi - lo < 0.000000000000001 Then Exit For
         Next
         Return (lo + hi) / 2
@@ -830,23 +838,10 @@ Partial Public Class Calculator
                 If nudge = 1 Then rw = rw - 2
                 processnumber(Xinput(Jvalue))
                 liste("CF" & Jvalue & "  " & money(stump) & " x" & Yinput(Jvalue))
-                ' IRR: the rate where the NPV is 0, by bisection.
-                Dim lo As Double = -0.99, hi As Double = 1, middle As Double
-                Dim sign As Integer = Math.Sign(cashflowNPV(lo))
-                Do While Math.Sign(cashflowNPV(hi)) = sign And hi < 1000
-                    hi = hi * 2
-                Loop
-                If sign = 0 Or Math.Sign(cashflowNPV(hi)) = sign Then
-                    liste("IRR = none")
-                Else
-                    For k As Integer = 1 To 200
-                        middle = (lo + hi) / 2
-                        If Math.Sign(cashflowNPV(middle)) = sign Then lo = middle Else hi = middle
-                        If hi - lo < 0.000000000000001 Then Exit For
-                    Next
-                    processnumber(Str((lo + hi) / 2 * 100))
-                    liste("IRR = " & stump & "%")
-                End If
+                ' IRR: the rate where the NPV is 0.
+                Dim sign As Integer = Math.Sign(cashflowNPV(-0.99)), irr As Double = Double.NaN
+                If sign <> 0 Then irr = bisect(AddressOf cashflowNPV, -0.99, 1, 1000, sign)
+                If Double.IsNaN(irr) Then liste("IRR = none") Else valueline("IRR = ", irr * 100, "%", False)
                 liste("") : nudge = 1
                 nextprompt("Cash Flow", "CFj")
             Case "discount"
