@@ -243,7 +243,7 @@ Partial Public Class Calculator
 		PTlength = VB.Len(ppertape)
 		
 		If VB.Left(PTitem, 1) = ":" Then
-		ElseIf stringsearch(PTitem, "i") = 0 = False Or stringsearch(PTitem, "\") = 0 = False Then
+		ElseIf stringsearch(Replace(PTitem, "bin", ""), "i") = 0 = False Or stringsearch(PTitem, "\") = 0 = False Then
 			Call stripcomplex(PTitem)
 			Exit Sub 'see if there is a root in the expression which often happens when turning on the ppd while it Is ON.
 		End If

@@ -160,6 +160,8 @@ Partial Public Class Calculator
         ' only passed to liste and is not stored.
         myfunction = name
         lockouta = 1
+        ' A new fit sizes its arrays again for its own parameters.
+        soslock = 0
         Call liste("Fit Data to Stored Function:")
         Call liste(" " + myfunction + "")
         Call liste(calculation)

@@ -283,17 +283,17 @@ Partial Public Class Calculator
         trigfunction_Click(abcd, efgh)
         super = 0
         Trigfunc = Trim(Display.Text)
-        ' For a negative imaginary part the angle a becomes -(180 - a), so an angle of 45 becomes
-        ' -135.
-        If CDbl(image1) < 0 Then Trigfunc = CStr(-1 * (180 - CDbl(Trigfunc)))
+        ' For a negative real part the angle turns by 180 towards the sign of the imaginary part,
+        ' so -3i3 gives 135 and -3i-3 gives -135.
+        If CDbl(real3) < 0 Then Trigfunc = CStr(CDbl(Trigfunc) + If(CDbl(image1) < 0, -180, 180))
         Display.Text = toslash
         trigfunction.Text = newPOLtheta
-        If Math.Sin(CDbl(Trigfunc)) <> 0 Then
+        If CDbl(image1) <> 0 Then
             ' The magnitude is found as imaginary part / sin(angle in degrees).
             zz = Trim(Str(CDbl(image1) / Math.Sin(CDbl(Trigfunc) * Math.PI / 180)))
         Else
-            ' With no imaginary part the magnitude is the real part itself.
-            zz = real3
+            ' With no imaginary part the magnitude is the size of the real part.
+            zz = CStr(Math.Abs(CDbl(real3)))
         End If
         preprint = 0
         RECtoPOL = CStr(zz) & " \ " & CStr(Trigfunc)

@@ -285,7 +285,7 @@ Partial Public Class Calculator
         ' Whole numbers are exact in a Double up to 2^53.
         If number <> Int(number) Or number < 2 Or number > 2 ^ 53 Then reenter() : Exit Sub
         SDT = Trim(Display.Text)
-        liste(Format(number, "0"))
+        liste(CStr(CLng(number)))
         Dim rest As Double = number, divisor As Double = 2, power As Integer, sign As String = "= "
         Do While divisor * divisor <= rest
             power = 0
@@ -293,14 +293,14 @@ Partial Public Class Calculator
                 rest = rest / divisor : power = power + 1
             Loop
             If power > 0 Then
-                liste(sign & Format(divisor, "0") & If(power > 1, "^" & power, "")) : sign = "* "
+                liste(sign & CLng(divisor) & If(power > 1, "^" & power, "")) : sign = "* "
             End If
             divisor = If(divisor = 2, 3, divisor + 2)
         Loop
         If sign = "= " Then
-            liste("= " & Format(number, "0") & "  (prime)")
+            liste("= " & CLng(number) & "  (prime)")
         ElseIf rest > 1 Then
-            liste("* " & Format(rest, "0"))
+            liste("* " & CLng(rest))
         End If
         liste("")
         nextprompt("Enter Number", "SDT")
@@ -826,7 +826,7 @@ Partial Public Class Calculator
                     Loop
                     ReDim Preserve Xinput(checkexpected) : ReDim Preserve Yinput(checkexpected)
                 End If
-                Xinput(Jvalue) = Trim(Display.Text)
+                Xinput(Jvalue) = Trim(Display.Text) : Yinput(Jvalue) = ""
                 nextprompt("Repeats (1)", "Nj")
             Case "Nj"
                 usedefault("Repeats (1)", "1")

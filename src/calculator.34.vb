@@ -89,6 +89,7 @@ Partial Public Class Calculator
 				x1x1 = Display.Text
 				Display.Text = ""
 			Else
+				lockout2 = 1
 				Exit Sub
 			End If
 			Display.Text = "input Y"
@@ -104,6 +105,7 @@ Partial Public Class Calculator
 				y1y1 = Display.Text
 				Display.Text = ""
 			Else
+				lockout2 = 1
 				Exit Sub
 			End If
 			operationexecute = 1

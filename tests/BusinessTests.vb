@@ -13,6 +13,11 @@ Public Class BusinessTests
             Assert.Equal("5%            $ 80.44", s.Tape.Last())
             s.Calc.ENTER.PerformClick()
             Assert.Equal("Init. Cash Flow", s.Calc.Display.Text)
+            ' A second round: a last flow whose repeats were never entered is left out.
+            s.Enter("-1000", "300", "4", "200")
+            s.Press(s.Calc.plus)
+            s.Enter("5")
+            Assert.Equal("5%            $ 63.79", s.Tape.Last())
         End Using
     End Sub
 

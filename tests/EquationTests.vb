@@ -53,6 +53,8 @@ Public Class EquationTests
             s.Calc.PrimeNumber.PerformClick()
             s.Enter("360")
             Assert.Equal({"360", "= 2^3", "* 3^2", "* 5", ""}, s.Tape.Skip(s.Tape.Length - 5))
+            s.Enter("9007199254740992")
+            Assert.Equal({"9007199254740992", "= 2^53", ""}, s.Tape.Skip(s.Tape.Length - 3))
         End Using
     End Sub
 

@@ -35,10 +35,12 @@ Public Class MendTests
     <Fact>
     Public Sub PolarFormsConvertBack()
         Using s As New Session()
-            For Each c In {({"0", "-4"}), ({"3", "-3"}), ({"-3", "3"}), ({"5", "0"})}
+            ' A positive magnitude and an angle in (-180, 180].
+            For Each c In {({"0", "-4", "4\-90"}), ({"3", "-3", "4.243\-45"}), ({"-3", "3", "4.243\135"}), ({"5", "0", "5"}), ({"-3", "4", "5\126.87"}), ({"-5", "0", "5\180"})}
                 s.Press(s.Calc.clear)
                 s.Key(c(0)) : s.Press(s.Calc.Bttni) : s.Key(c(1))
                 s.Press(s.Calc.BttnP)
+                Assert.Equal(c(2), s.Calc.Display.Text)
                 Assert.Equal({Val(c(0)), Val(c(1))}, Rectangular(s.Calc.Display.Text))
             Next
             s.Press(s.Calc.clear)
@@ -117,6 +119,13 @@ Public Class MendTests
             Assert.Contains("m= 2   b= 0", s.Tape)
             s.Press(s.Calc.clear)
             Data(s, "fit.txt", "1 3", "2 5", "3 7", "4 9")
+            ' Stored fits from the menu, one after another without C.
+            For Each item In {s.Calc.Line, s.Calc.Line, s.Calc.Quadratic}
+                item.PerformClick()
+                Fit(s, "", "fit.txt")
+                Assert.Equal("Iterations= 1", s.Tape.Reverse().First(Function(l) l.StartsWith("Iterations=")))
+            Next
+            Assert.StartsWith("C =", s.Tape.Reverse().First(Function(l) l.StartsWith("C =") Or l.StartsWith("B =")))
             Fit(s, ":A*x+B=", "fit.txt")
             Fit(s, ":A*x^2+B*x+C=", "fit.txt")
             Assert.Contains("Iterations= 1", s.Tape)
@@ -132,6 +141,13 @@ Public Class MendTests
             Assert.Equal("input X", s.Calc.Display.Text)
             s.Key("3") : s.Press(s.Calc.FunctionSender)
             Assert.Equal({"x =3", "y = $ 9.00"}, s.Tape.Skip(s.Tape.Length - 2))
+            ' A function of x and y, with "=" pressed once on each prompt before its value.
+            s.Press(s.Calc.clear)
+            s.Type(":x*y+1=")
+            s.Press(s.Calc.FunctionSender, s.Calc.equal)
+            s.Key("2") : s.Press(s.Calc.equal, s.Calc.equal)
+            s.Key("3") : s.Press(s.Calc.equal)
+            Assert.Equal({"x=2 y=3", "z = $ 7.00"}, s.Tape.Skip(s.Tape.Length - 2))
         End Using
     End Sub
 
