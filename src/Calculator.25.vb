@@ -439,12 +439,12 @@ Partial Public Class Calculator
 		Dim julian, Yester, tommso, Stillcome As String
 		Dim currentyear As String
 		
-		Today = Now()
+		Today = Now.Date
 		currentyear = DatePart("yyyy", Today)
 		Yester = DateSerial(currentyear - 1, 12, 31)
 		tommso = DateSerial(currentyear + 1, 1, 1)
 		' This counts days from 31 December of last year, so 1 January gives 1. DateDiff with "d"
-		' counts date boundaries, so the time of day does not matter.
+		' counts whole days, so Today is taken without its time of day.
 		Stillcome = DateDiff("d", Yester, Today)
 		' The ordinal suffix follows the last digit, except that 11, 12 and 13 take "th". So 21
 		' gives "21st", 111 gives "111th" and 112 gives "112th".
