@@ -183,7 +183,7 @@ badfile:
             If mean.Text = "stat" And BASEset.Text = "dec" And pLOCK <> 1 Then
                 ' A zero magnitude ends the press without adding the angle separator.
                 If Val(Display.Text) = 0 Then Exit Sub
-                If Label4.Text = "Currency" Then ChkCurrency_Click((abcd), (efgh))
+                If Label4.Text = "Currency" Then ChkCurrency_Click((abcd), (efgh)) : firstnumber = firstnumberc
                 inputsupport()
                 ' " \ " separates magnitude from angle; Bttni looks for "\" to recognise a polar
                 ' value.
@@ -218,7 +218,7 @@ badfile:
         Else
             If Not IsNumeric(Display.Text) Then Exit Sub
             If mean.Text = "stat" And BASEset.Text = "dec" And iLOCK <> 1 Then
-                If Label4.Text = "Currency" Then ChkCurrency_Click((abcd), (efgh))
+                If Label4.Text = "Currency" Then ChkCurrency_Click((abcd), (efgh)) : firstnumber = firstnumberc
                 inputsupport()
                 If Trim(Display.Text) = "" Then
                     Display.Text = "0i"

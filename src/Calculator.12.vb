@@ -7,7 +7,7 @@ Partial Public Class Calculator
 		
 		If eror = 0 Then
 		
-		If Not IsNumeric(Display.Text) Then Exit Sub
+		If Not IsNumeric(Display.Text) And BASEset.Text <> "hex" Then Exit Sub
 		
 		' In hexadecimal mode the key appends the digit A and computes nothing.
 		If eror = 0 And BASEset.Text = "hex" Then
@@ -130,18 +130,13 @@ Partial Public Class Calculator
                     Exit Sub
                 End If
             Case "tan-1"
-                ' An exact ±1 is caught here because the series below barely converges at that
-                ' point.
-                If Display.Text ^ 2 = 1 Then
-                    If iACTIVE = 1 Or pACTIVE = 1 Then
-                        Display.Text = CStr(45 * Math.Sign(CDbl(Display.Text)))
-                    Else
-                        Display.Text = "value^2 = 1"
-                        eror = 1
-                    End If
+                ' For a complex or polar number an exact ±1 is answered here as an exact ±45; a
+                ' real ±1 runs through the half-angle series below.
+                If Display.Text ^ 2 = 1 And (iACTIVE = 1 Or pACTIVE = 1) Then
+                    Display.Text = CStr(45 * Math.Sign(CDbl(Display.Text)))
                     Exit Sub
                 End If
-                If Display.Text ^ 2 < 1 Then
+                If Display.Text ^ 2 <= 1 Then
                     ' The series runs on the half angle, tan(a/2) = u / (1 + sqrt(1 + u^2)), which
                     ' stays below 0.42, so it converges quickly also near +-1.
                     u = Display.Text / (1 + Math.Sqrt(1 + Display.Text ^ 2))
@@ -162,6 +157,7 @@ Partial Public Class Calculator
                     
                     Display.Text = Str(triganswer)
                     Display.Text = CStr(2 * CDbl(Display.Text) * 180 / Math.PI)
+                    degback = 1
                 Else
                     ' For |u| > 1 this uses +-pi/2 - 1/u + 1/(3u^3) - ..., which converges in powers
                     ' of 1/u; the sign of u picks +-pi/2. It runs on the half angle as above, with u

@@ -13,8 +13,9 @@ Partial Public Class Calculator
 
 
         If eror = 0 Then
-            ' Non-numeric text leaves without touching any state, unlike the resets at the end.
-            If IsNumeric((Display.Text)) = False Then
+            ' Non-numeric text outside hex leaves without touching any state, unlike the resets at
+            ' the end.
+            If IsNumeric((Display.Text)) = False And BASEset.Text <> "hex" Then
 
                 Exit Sub
             End If
@@ -200,6 +201,8 @@ Partial Public Class Calculator
                     ' Seconds are rounded to the Decimalplaces count, so that box must hold a
                     ' whole number.
                     seconds = Math.Round(fractionalminutes * 60, CInt(Decimalplaces.Text))
+                    If Math.Abs(seconds) = 60 Then minutes = minutes + Math.Sign(seconds) : seconds = 0
+                    If Math.Abs(minutes) = 60 Then degrees = degrees + Math.Sign(minutes) : minutes = 0
                     fractionalseconds = fractionalminutes * 60 - seconds
 
                     '//////////////////////////////////////////////
@@ -301,17 +304,17 @@ Partial Public Class Calculator
 
                 End If
 
-
-                ' store is empty for every other label, so only a blanked label is restored.
-                If store <> "" Then
-                    Conversion_Renamed.Text = store
-                End If
-
-                ' Cleared so a later press cannot restore a stale label.
-                store = ""
-
                 preprint = 1
             End If
+
+            ' store is empty for every other label, so only a blanked label is restored, whether
+            ' or not a tape line was written.
+            If store <> "" Then
+                Conversion_Renamed.Text = store
+            End If
+
+            ' Cleared so a later press cannot restore a stale label.
+            store = ""
 
 
         End If

@@ -212,7 +212,7 @@ end1:
                     inputsupport()
                     Display.Text = "."
 
-                Case "."
+                Case ".", "0."
                     inputsupport()
                     Display.Text = "-."
 
@@ -315,6 +315,7 @@ end1:
         Exit Sub
 randy:
         Display.Text = "No C: or other drive"
+        FileClose()
     End Sub
 
 

@@ -114,7 +114,7 @@ Partial Public Class Calculator
                     If rate_Renamed <> 0 Then
                         ' Interest earned only: principle * (1 + rate/100)^n - principle. For
                         ' example, 1000 at 5 for 2 periods gives 1102.5 - 1000 = 102.5.
-                        runner2 = Str(-principle + ((principle) * (((1 + (rate_Renamed / 100)) ^ (secondnumberc)))))
+                        runner2 = Str(-principle + ((principle) * (((1 + (rate_Renamed / 100)) ^ (If(Trim(Label4.Text) = "Real", secondnumber, secondnumberc))))))
                         processnumber((runner2))
                         memred = " pds. (= " & money(stump) & ")"
                     End If
@@ -204,7 +204,7 @@ Partial Public Class Calculator
                                 Loop
                                 tapeitem = replacechar(tapeitem, ",", "")
                                 tapeitem = (Val(tapeitem))
-                                If changesign = True Then tapeitem = ((-1) * tapeitem)
+                                If changesign = True Then tapeitem = ((-1) * tapeitem) : changesign = False
                             Else
                                 ' On a real tape line the first character is the operator, so it
                                 ' is dropped.
@@ -271,7 +271,7 @@ Partial Public Class Calculator
                                     length = Len(Display.Text)
                                     aa = VB.Left(Display.Text, imag - 1)
                                     reala = VB.Right(Display.Text, length - imag)
-                                    If IsNumeric(CDbl(aa)) And IsNumeric(CDbl(reala)) Then If super = 0 Then liste(operation & " " & aa & " +  i * (" & reala & ")")
+                                    If IsNumeric(aa) And IsNumeric(reala) Then If super = 0 Then liste(operation & " " & aa & " +  i * (" & reala & ")")
                                 Else
                                     If super = 0 Then liste(operation & " " & Display.Text)
                                 End If
@@ -311,10 +311,11 @@ Partial Public Class Calculator
                                         Dim imag2 As Short
                                         imag2 = findpos2(Display.Text, "i")
                                         If imag2 <> 0 Then
+                                            If VB.Left(Display.Text, 1) = "i" Then Display.Text = "0" & Display.Text : imag2 = imag2 + 1
                                             length2 = Len(Display.Text)
                                             imagary2 = VB.Left(Display.Text, imag2 - 1)
                                             realb = VB.Right(Display.Text, length2 - imag2)
-                                            If IsNumeric(CDbl(imagary2)) And IsNumeric(CDbl(realb)) Then If super = 0 Then liste("÷ " & imagary2 & " +  i * (" & realb & ")")
+                                            If IsNumeric(imagary2) And IsNumeric(realb) Then If super = 0 Then liste("÷ " & imagary2 & " +  i * (" & realb & ")")
                                         Else
                                             liste("÷ " & Display.Text)
                                         End If
@@ -544,7 +545,7 @@ Partial Public Class Calculator
                             savver = hmstime
                         Else
                             If iACTIVE = 0 And pACTIVE = 0 Then
-                                savver = Str(System.Math.Round(CDbl(answerc), CInt(Decimalplaces.Text)))
+                                savver = Str(System.Math.Round(CDbl(DT), CInt(Decimalplaces.Text)))
                             End If
                         End If
 

@@ -163,7 +163,7 @@ Partial Public Class Calculator
                             End While
                             tapeentry = replacechar(tapeentry, ",", "")
                             tapeentry = Val(tapeentry)
-                            If changesign = True Then tapeentry = -1 * tapeentry
+                            If changesign = True Then tapeentry = -1 * tapeentry : changesign = False
                         Else
                             ' The first character of other rows is the operator column ("+" or
                             ' blank) and is dropped; Val reads the number that follows.
@@ -320,7 +320,7 @@ Partial Public Class Calculator
                                     pparsub = findpos2(Display.Text, "i")
 
                                     If pACTIVE = 1 Then
-                                        If VB.Left(Display.Text, 2) = "\" Then
+                                        If VB.Left(Display.Text, 1) = "\" Then
                                             Display.Text = "0" + Display.Text
                                             pparsub = pparsub + 1
                                         End If

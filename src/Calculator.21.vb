@@ -197,7 +197,7 @@ Partial Public Class Calculator
 		
 		' At most two leading operator or marker characters are dropped.
 		For i = 1 To 2
-			If VB.Left(PTT, 1) = "*" Or VB.Left(PTT, 1) = "+" Or VB.Left(PTT, 1) = "-" Or VB.Left(PTT, 1) = "÷" Or VB.Left(PTT, 1) = "d" Or VB.Left(PTT, 1) = "q" Or VB.Left(PTT, 1) = "v" Or VB.Left(PTT, 1) = "^" Or VB.Left(PTT, 1) = "i" Or VB.Left(PTT, 1) = "K" Or VB.Left(PTT, 1) = "=" Then PTT = VB.Right(PTT, p - 1)
+			If VB.Left(PTT, 1) = "*" Or VB.Left(PTT, 1) = "+" Or VB.Left(PTT, 1) = "-" Or VB.Left(PTT, 1) = "÷" Or VB.Left(PTT, 1) = "d" Or VB.Left(PTT, 1) = "q" Or VB.Left(PTT, 1) = "v" Or VB.Left(PTT, 1) = "^" Or VB.Left(PTT, 1) = "i" Or VB.Left(PTT, 1) = "K" Or VB.Left(PTT, 1) = "=" Then PTT = VB.Right(PTT, VB.Len(PTT) - 1)
 		Next 
 		
 		If findpos2((PTT), "i") <> 0 Then
@@ -242,7 +242,7 @@ Partial Public Class Calculator
 		PTitem = Trim(ppertape)
 		PTlength = VB.Len(ppertape)
 		
-		If VB.Left(PTitem, 1) = ":" Then
+		If VB.Left(PTitem, 1) = ":" Or VB.Left(PTitem, 5) = "First" Then
 		ElseIf stringsearch(Replace(PTitem, "bin", ""), "i") = 0 = False Or stringsearch(PTitem, "\") = 0 = False Then
 			Call stripcomplex(PTitem)
 			Exit Sub 'see if there is a root in the expression which often happens when turning on the ppd while it Is ON.
@@ -291,8 +291,8 @@ Partial Public Class Calculator
 						End If
 					End If
 				Next 
-				If VB.Left(PTitem, 1) = "+" Or VB.Left(PTitem, 1) = "-" Or VB.Left(PTitem, 1) = "*" Or VB.Left(PTitem, 1) = "÷" Or VB.Left(PTitem, 1) = "d" Or VB.Left(PTitem, 1) = "q" Or VB.Left(PTitem, 1) = "v" Or VB.Left(PTitem, 1) = "^" Or VB.Left(PTitem, 1) = "i" Or VB.Left(PTitem, 1) = "K" Then PTitem = VB.Right(PTitem, PTlength - 1)
-				If VB.Left(PTitem, 1) = "+" Or VB.Left(PTitem, 1) = "-" Or VB.Left(PTitem, 1) = "*" Or VB.Left(PTitem, 1) = "÷" Or VB.Left(PTitem, 1) = "d" Or VB.Left(PTitem, 1) = "q" Or VB.Left(PTitem, 1) = "v" Or VB.Left(PTitem, 1) = "^" Or VB.Left(PTitem, 1) = "i" Or VB.Left(PTitem, 1) = "K" Then PTitem = VB.Right(PTitem, PTlength - 1)
+				If VB.Left(PTitem, 1) = "+" Or VB.Left(PTitem, 1) = "-" Or VB.Left(PTitem, 1) = "*" Or VB.Left(PTitem, 1) = "÷" Or VB.Left(PTitem, 1) = "d" Or VB.Left(PTitem, 1) = "q" Or VB.Left(PTitem, 1) = "v" Or VB.Left(PTitem, 1) = "^" Or VB.Left(PTitem, 1) = "i" Or VB.Left(PTitem, 1) = "K" Then PTitem = VB.Right(PTitem, VB.Len(PTitem) - 1)
+				If VB.Left(PTitem, 1) = "+" Or VB.Left(PTitem, 1) = "-" Or VB.Left(PTitem, 1) = "*" Or VB.Left(PTitem, 1) = "÷" Or VB.Left(PTitem, 1) = "d" Or VB.Left(PTitem, 1) = "q" Or VB.Left(PTitem, 1) = "v" Or VB.Left(PTitem, 1) = "^" Or VB.Left(PTitem, 1) = "i" Or VB.Left(PTitem, 1) = "K" Then PTitem = VB.Right(PTitem, VB.Len(PTitem) - 1)
 			End If 'end of else first second
 		End If 'end of else ":".
 		If Label4.Text = "Currency" Or memcolor(memset) = "Cur" Then

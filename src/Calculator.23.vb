@@ -317,7 +317,7 @@ Partial Public Class Calculator
 				End If
 			End If
 			If z = 1 Then
-				If IsNumeric(Mid(btr, i, 1)) Or Mid(btr, i, 1) = "." Or Mid(btr, i, 1) = "E" Or Mid(btr, i, 1) = "+" Or Mid(btr, i, 1) = "-" Then
+				If IsNumeric(Mid(btr, i, 1)) Or Mid(btr, i, 1) = "." Or Mid(btr, i, 1) = "E" OrElse ((Mid(btr, i, 1) = "+" Or Mid(btr, i, 1) = "-") AndAlso Mid(btr, i - 1, 1) = "E") Then
 					If Mid(btr, i, 1) = "." Then
 						If bfz = 0 Then
 							bfz = 1

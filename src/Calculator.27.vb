@@ -148,6 +148,7 @@ Partial Public Class Calculator
     Function getfileonly(ByVal fiiile)
         Dim row As Short
         row = Len(fiiile) 'find original file name length
+        fiile = fiiile
         For iii = row To 1 Step -1 'working backward, find / or \
             If Mid(fiiile, iii, 1) = "/" Or Mid(fiiile, iii, 1) = "\" Then
                 fiile = Strings.Right(fiiile, row - iii) 'retrieve file name
@@ -251,6 +252,7 @@ Partial Public Class Calculator
         Exit Sub
 loaderror:
         Display.Text = "FileError7:"
+        FileClose()
     End Sub
     ''' <summary>
     ''' Back substitution on an upper-triangular augmented matrix whose last column holds the

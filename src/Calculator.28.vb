@@ -11,9 +11,9 @@ Partial Public Class Calculator
                 ' Tabs go only between columns, so 3 columns give "a<tab>b<tab>c" with no trailing
                 ' tab.
                 If j < Mcols Then
-                    textline = textline + invrse(iii, j) + Chr(9)
+                    textline = textline & invrse(iii, j) & Chr(9)
                 Else
-                    textline = textline + invrse(iii, j)
+                    textline = textline & invrse(iii, j)
                 End If
             Next j
             PrintLine(1, textline)
@@ -24,6 +24,7 @@ Partial Public Class Calculator
         Exit Sub
 outerror:
         Display.Text = "File Error:2"
+        FileClose()
         Exit Sub
     End Sub
 End Class

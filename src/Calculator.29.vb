@@ -173,10 +173,10 @@ Partial Public Class Calculator
 
                         listmatrix(matrix)
 
-                        ' Row and column counts may differ by one. Mcols = Mrows + 1 means the
-                        ' last column holds the right-hand side, as the root check below
-                        ' subtracts matrix(i, Mcols).
-                        If (Mrows > (Mcols + 1)) Or (Mrows < (Mcols - 1)) Then
+                        ' The matrix is square, or has one more column than rows. Mcols = Mrows
+                        ' + 1 means the last column holds the right-hand side, as the root check
+                        ' below subtracts matrix(i, Mcols).
+                        If (Mrows > Mcols) Or (Mrows < (Mcols - 1)) Then
                             liste("Matrix not square.")
                             liste("No results.")
                             Exit Sub
@@ -569,8 +569,10 @@ Partial Public Class Calculator
 
         Exit Sub
 Bad:
-        ' Only a message is shown here. Values entered before the error stay entered.
+        ' Only a message is shown here, and the file is closed. Values entered before the error
+        ' stay entered.
         Display.Text = "/////Bad data file"
+        FileClose()
 
 
     End Sub

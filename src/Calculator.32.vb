@@ -109,6 +109,7 @@ Partial Public Class Calculator
                     End If
 
                 Case ")", "]", "}"
+                    If openbracket = 1 Then liste("   Incorrect Formula.") : liste(" ") : Display.Text = "" : fulldisplay = "" : Exit Sub
                     If lastcoefficient = "" Then totalweight = totalweight + weight : lastcoefficient = 1 Else totalweight = totalweight + weight * CDbl(lastcoefficient)
                     liste(lastsymbol & Symbol & "   " & weight & " x " & lastcoefficient)
                     Symbol = "subT="

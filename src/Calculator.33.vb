@@ -510,7 +510,7 @@ Partial Public Class Calculator
             Case "U"
                 ' U, V and W never look at the next character. The position stays on the letter
                 ' itself, and any lowercase letter after it is left for the caller.
-                weight = 238.0508  'U
+                weight = 238.02891  'U
                 Symbol = "U"
 
             Case "V"

@@ -1,7 +1,7 @@
 Partial Public Class Calculator
     Inherits System.Windows.Forms.Form
 
-    Sub growarray(ByVal tapelist, ByVal oldsize, ByVal check)
+    Sub growarray(ByRef tapelist, ByVal oldsize, ByVal check)
         Dim small As Short
         ReDim holder(oldsize)
         For small = 0 To oldsize
@@ -13,7 +13,7 @@ Partial Public Class Calculator
         Next
     End Sub
 
-    Sub myredim(ByVal holder)
+    Sub myredim(ByRef holder)
         ReDim holder(50)
     End Sub
 

@@ -90,9 +90,9 @@ Partial Public Class Calculator
             ' soslock keeps these arrays from being recreated, and so cleared, on later calls.
             If soslock = 0 Then
                 n = totalparams
-                ' Sized 9 rather than n because linefromdata always receives paramvalue(1) to
-                ' paramvalue(9) and lorentzian3 reads nine, so at most nine parameters fit.
-                ReDim paramvalue(9)
+                ' At least 9, because linefromdata always receives paramvalue(1) to paramvalue(9)
+                ' and lorentzian3 reads nine; a user equation may name more.
+                ReDim paramvalue(Math.Max(n, 9))
                 ReDim oldparamvalue(n)
                 ReDim SOS(n)
                 ReDim oldSOS(n)
@@ -218,6 +218,9 @@ Partial Public Class Calculator
                     'This is the file dialog box to bring up
                     If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
 
+                        ' A read that fails, such as one past the end of an empty file, ends at
+                        ' readerror, which closes the file.
+                        On Error GoTo readerror
                         FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
 
                         'findposition contains the position of the data separator
@@ -294,9 +297,9 @@ Partial Public Class Calculator
                             displayXYinput(dataX(k), dataY(k))
                             totalxy = totalxy + Val(dataY(k))
 
-                            ' Only negative values are refused, so an x of 0 for the log
-                            ' functions, or a y of 0 for exponen, passes.
-                            If CDbl(dataX(k)) < 0 And (myfunction = "natlog" Or myfunction = "logbase10") Then Display.Text = "Xval<0 k=" + CStr(k) : FileClose(1) : Exit Sub
+                            ' The log functions refuse an x of 0 or below; exponen refuses only a
+                            ' negative y, so a y of 0 passes.
+                            If CDbl(dataX(k)) <= 0 And (myfunction = "natlog" Or myfunction = "logbase10") Then Display.Text = "Xval<=0 k=" + CStr(k) : FileClose(1) : Exit Sub
                             If CDbl(dataY(k)) < 0 And myfunction = "exponen" Then Display.Text = "Yval<0 k=" + CStr(k) : FileClose(1) : Exit Sub
                             ' k is the next free slot, starting at 1. The bound starts at 5 and
                             ' doubles when full: 5, 10, 20.
@@ -311,6 +314,7 @@ Partial Public Class Calculator
                         End While
 
                         FileClose(1)
+                        On Error GoTo 0
                         fileonly = getfileonly(OpenFileDialog1.FileName)
                         liste("File: " + fileonly)
 
@@ -578,7 +582,7 @@ Partial Public Class Calculator
                                             minutes = Trim(Str(Int((timeelapsed - timehold - (CDbl(hours) * 3600)) / 60)))
                                             If Len(minutes) = 1 Then minutes = "0" + minutes
 
-                                            seconds = Trim(Str(Math.Round(timeelapsed - timehold - (CDbl(hours) * 3600) - (CDbl(minutes) * 60), 0)))
+                                            seconds = Trim(Str(Int(timeelapsed - timehold - (CDbl(hours) * 3600) - (CDbl(minutes) * 60))))
 
                                             If Len(seconds) = 1 Then seconds = "0" + seconds
                                             'elapsed time = 00:00:00
@@ -587,7 +591,7 @@ Partial Public Class Calculator
                                         Else
                                             minutes = Trim(Str(Int((timeelapsed - timehold) / 60)))
                                             If Len(minutes) = 1 Then minutes = "0" + minutes
-                                            seconds = Trim(Str(Math.Round(timeelapsed - timehold - (CDbl(minutes) * 60), 0)))
+                                            seconds = Trim(Str(Int(timeelapsed - timehold - (CDbl(minutes) * 60))))
                                             If Len(seconds) = 1 Then seconds = "0" + seconds
                                             liste("elapsed time = " + minutes + ":" + seconds)
 
@@ -636,7 +640,10 @@ Partial Public Class Calculator
             End If 'fourth condition
 
         End If
-
+        Exit Sub
+readerror:
+        Display.Text = "Bad data file."
+        FileClose(1)
     End Sub
 
 

@@ -112,6 +112,7 @@ Partial Public Class Calculator
                 Xcorr = 5
                 Ycorr = 10
         End Select
+        rpen.Dispose()
     End Sub
     Public Function fixxX(ByVal x) As Object
         x = Xcorr + x
@@ -168,8 +169,8 @@ Partial Public Class Calculator
         xxxx = 0
         yyyy = 0
         If skipload = 0 Then
-            ' This handler covers only the first pass. It is switched off again before the file is
-            ' reopened.
+            ' This handler covers the first pass. It is switched off after it and on again before
+            ' the file is reopened for the second pass.
             On Error GoTo datafile
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                 FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
@@ -215,6 +216,7 @@ Partial Public Class Calculator
             ' data holds.
             SelectAxes(10, 20, 30, 40)
             ok = 0
+            On Error GoTo datafile
             FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
             Do While Not EOF(1)
                 Input(1, rrr)
@@ -358,6 +360,7 @@ Partial Public Class Calculator
         Else
             skipload = 0
         End If
+        rpen.Dispose() : redbrush.Dispose() : blackbrush.Dispose()
         Exit Sub
 datafile:
         Display.Text = "Bad Data File."
@@ -373,5 +376,6 @@ datafile:
         newiXnewiYinrange()
         PTgraphics.FillEllipse(blueishbrush, newix - 3, newiy - 3, 6, 6)
         GRbox.Refresh()
+        blueishbrush.Dispose()
     End Sub
 End Class

@@ -78,6 +78,7 @@ Partial Public Class Calculator
             oldiy = newiy
         Next xxj
         GRbox.Refresh()
+        mypen.Dispose()
     End Sub
     ''' <summary>
     ''' Clamps to one pixel past each edge: -1 to 151 vertically, -1 to 388 horizontally.
@@ -198,9 +199,9 @@ Partial Public Class Calculator
                 liste("Dataset as Pie Chart.")
                 liste("File: " & myfile)
 
+                ' A new file starts a new pie, with no labels left from an earlier one.
+                etotal = 0 : total = 0 : ReDim labels(chck)
                 Do While Not EOF(1)
-                    ' Neither etotal nor total is reset here, so a new file adds to earlier
-                    ' entries.
                     etotal += 1
                     If etotal = chck Then
                         chck *= 2

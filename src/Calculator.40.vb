@@ -34,6 +34,8 @@ Partial Public Class Calculator
 
                 liste("Bar Graph of data:")
                 liste("File: " & bigstinky)
+                ' A new file starts a new count, sum and extremes.
+                bars = 0 : Ysum = 0 : ymax = -10 ^ 200 : ymin = 10 ^ 200
                 Do While Not EOF(1)
                     bars += 1
                     ' Ypoint is 1-based and grows by doubling, so check2 must be above zero before
@@ -44,8 +46,6 @@ Partial Public Class Calculator
                     ' One non-numeric entry ends the load. The counters and values read before it
                     ' stay in the fields.
                     If IsNumeric(xy) Then Ypoint(bars) = xy Else liste("Bad data set.") : FileClose() : Exit Sub
-                    ' ymax and ymin are compared against whatever the fields already hold. A set
-                    ' with only positive numbers therefore keeps the earlier ymin.
                     If Ypoint(bars) > ymax Then ymax = Ypoint(bars)
                     If Ypoint(bars) < ymin Then ymin = Ypoint(bars)
                     Ysum = Ysum + Ypoint(bars)
@@ -183,6 +183,7 @@ Partial Public Class Calculator
         If skipload = 0 Then liste("Smallest Value= " & CStr(ymin))
         If skipload = 0 Then liste("")
         GRbox.Refresh()
+        redpen.Dispose() : bluepen.Dispose() : greenpen.Dispose() : redbrush.Dispose()
     End Sub
     ''' <summary>
     ''' A dash of jummp pixels is drawn every stepe pixels across the plot width.
@@ -194,6 +195,7 @@ Partial Public Class Calculator
         For i = 2 To 387 Step stepe
             PTgraphics.DrawLine(hotpink, i, Yvalue, i + jummp, Yvalue)
         Next i
+        hotpink.Dispose()
     End Sub
 
     Private Sub NextXY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextXY.Click

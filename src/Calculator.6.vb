@@ -133,7 +133,8 @@ L0:
     ''' </summary>
     Private Sub regression2()
         'continues a ENTER F5 key sequence
-        If Display.Text = "" Then GoTo rescue
+        ' An empty display is taken as X = 0.
+        If Display.Text = "" Then Display.Text = "0" : GoTo rescue
 
         If Display.Text = "input X" Or Display.Text = "input Y" Or Display.Text = "Select X." Then
 

@@ -421,10 +421,12 @@ getout:
 							Display.Text = hmstime
 						Else
 							baseincrement = 0
+							If currencyrecord = 1 Then currencyrecord = 0 : Decimalplaces.Text = "1" : ChkCurrency_Click(abcd, efgh)
 							Exit Sub
 						End If
 					Else
 						baseincrement = 0
+						If currencyrecord = 1 Then currencyrecord = 0 : Decimalplaces.Text = "1" : ChkCurrency_Click(abcd, efgh)
 						Exit Sub
 					End If
 				End If
@@ -497,6 +499,7 @@ getout:
 			dsplytext = Microsoft.VisualBasic.Right(dsplytext, length2 - 1)
 			length2 = Len(dsplytext)
 			negative = 1
+			striing = dsplytext
 		End If
 		callanswer5 = 0
 		' findpos reads letter and striing and leaves the point's position in findposition.

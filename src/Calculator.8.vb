@@ -201,7 +201,7 @@ Partial Public Class Calculator
 	Private Sub mean_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mean.Click
 		
 		If eror = 0 Then
-			If Not IsNumeric(Display.Text) And Not Display.Text = "" Then Exit Sub
+			If Not IsNumeric(Display.Text) And Not Display.Text = "" And BASEset.Text <> "hex" Then Exit Sub
 			' In hex mode this button enters the digit E instead of stepping the statistics mode.
 			If BASEset.Text = "hex" Then inputsupport() : Display.Text = Display.Text & "E" : Exit Sub
 			If BASEset.Text <> "dec" Then Exit Sub

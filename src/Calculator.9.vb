@@ -95,7 +95,7 @@ Partial Public Class Calculator
 			If BASEset.Text <> "dec" Then
 				Exit Sub
 			End If
-			If Label4.Text = "Currency" Then ChkCurrency_Click(abcd, efgh) ' SUSPEND CURRENCY
+			If Label4.Text = "Currency" Then ChkCurrency_Click(abcd, efgh) : firstnumber = firstnumberc ' SUSPEND CURRENCY
 			If Len(Display.Text) > 0 And Display.Text <> "." Then
 				If finished = 0 Then
 					operationexecute = 0 : digitcount = 1 : callanswer = 0
@@ -393,9 +393,9 @@ Partial Public Class Calculator
 						Display.Text = "0.082058" : pii = 9 : constantunits = "Gas C.(l*atm)"
 				End Select
 
-				' "rand" matches no case above, so it is kept out of memory; memread makes the
-				' next label press print the constant's label.
-				If memory(memset) = "" And constants_Renamed.Text <> "rand" Then
+				' "rand" and "randL" match no case above, so they are kept out of memory; memread
+				' makes the next label press print the constant's label.
+				If memory(memset) = "" And constants_Renamed.Text <> "rand" And constants_Renamed.Text <> "randL" Then
 					memory(memset) = Trim(Display.Text) & " " & constantunits
 					constantlabels(pii)
 					memorylabel(memset) = memred : memred = ""

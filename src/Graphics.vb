@@ -23,6 +23,7 @@ Public Class Graphics
         ' Drawn outside any Paint handler, so the line disappears whenever the box repaints.
         G = Graph.CreateGraphics()
         G.DrawLine(P, 4, 5, 60, 70)
+        P.Dispose() : G.Dispose()
     End Sub
 
 End Class

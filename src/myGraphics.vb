@@ -32,7 +32,9 @@ Public Class myGraphics
         Dim myPen As New Pen(Color.Red, 1)
 
 
-        ' Each click replaces the earlier image with a blank bitmap the size of the picture box.
+        ' Each click replaces the earlier image, which is released, with a blank bitmap the size
+        ' of the picture box.
+        If myWindow.Image IsNot Nothing Then myWindow.Image.Dispose()
         myWindow.Image = New Bitmap(myWindow.Width, myWindow.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
         MyGraph = Drawing.Graphics.FromImage(myWindow.Image)
         MyGraph.DrawLine(myPen, 5, 5, 50, 50)
@@ -47,6 +49,7 @@ Public Class myGraphics
 
         ' Repaints so the new image shows.
         myWindow.Refresh()
+        myPen.Dispose() : MyGraph.Dispose()
 
     End Sub
 

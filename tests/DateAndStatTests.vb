@@ -27,6 +27,8 @@ Public Class DateAndStatTests
             Assert.Equal("Second Date", s.Calc.Display.Text)
             s.Type("@12/25/2026=") : s.Calc.ENTER.PerformClick()
             Assert.Equal({"First Date: 1/1/2026", "Second Date: 12/25/2026", "------------", "= 358 days", ""}, s.Tape.Skip(s.Tape.Length - 5))
+            s.Press(s.Calc.clear) : s.Recall("First Date: 1/1/2026")
+            Assert.Equal("@1/1/2026", s.Calc.Display.Text)
         End Using
     End Sub
 

@@ -12,13 +12,9 @@ Public Class KeyAndMenuTests
             Assert.Equal("= $ 1,024.00", s.Tape.Last(Function(l) l <> ""))
             s.Press(s.Calc.clear) : s.Key("2") : s.Press(s.Calc.times, s.Calc.OP) : s.Key("3") : s.Press(s.Calc.plus) : s.Key("4") : s.Press(s.Calc.CP, s.Calc.equal)
             Assert.Equal("= $ 14.00", s.Tape.Last(Function(l) l <> ""))
+            s.Press(s.Calc.clear) : s.Key("2") : s.Press(s.Calc.times) : s.Key("3") : s.Press(s.Calc.exponent) : s.Key("2") : s.Press(s.Calc.equal)
+            Assert.Equal("= 600", s.Tape.Last(Function(l) l <> ""))
         End Using
-    End Sub
-
-    ''' <summary>Double-clicks the last tape line that reads as given.</summary>
-    Private Sub Recall(ByVal s As Session, ByVal line As String)
-        s.Calc.papertape.SelectedIndex = Array.LastIndexOf(s.Tape, line)
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.Calc.papertape, {EventArgs.Empty})
     End Sub
 
     <Fact>
@@ -38,7 +34,9 @@ Public Class KeyAndMenuTests
             ' In hex the trigonometry key is the digit A.
             s.Key("1") : s.Press(s.Calc.trigfunction, s.Calc.plus) : s.Key("6") : s.Press(s.Calc.equal)
             Assert.Equal("= 20 hex", s.Tape.Last(Function(l) l <> ""))
-            Recall(s, "= 1000 bin")
+            s.Press(s.Calc.clear, s.Calc.trigfunction) : s.Key("1") : s.Press(s.Calc.plus) : s.Key("1") : s.Press(s.Calc.equal)
+            Assert.Equal("= A2 hex", s.Tape.Last(Function(l) l <> ""))
+            s.Recall("= 1000 bin")
             Assert.Equal("bin", s.Calc.BASEset.Text)
             s.Press(s.Calc.plus) : s.Key("1") : s.Press(s.Calc.equal)
             Assert.Equal("= 1001 bin", s.Tape.Last(Function(l) l <> ""))
@@ -59,6 +57,21 @@ Public Class KeyAndMenuTests
             Loop
             s.Press(s.Calc.Conversion_Renamed)
             Assert.Equal("log 100   (= 2)", s.Tape.Last())
+            Do Until s.Calc.Conversion_Renamed.Text = "°F>C"
+                s.Press(s.Calc.ConversionAdv)
+            Loop
+            s.Press(s.Calc.regression) : s.Key("212") : s.Press(s.Calc.Conversion_Renamed)
+            Assert.Equal("°F>C", s.Calc.Conversion_Renamed.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CompoundInterestInCurrencyAndReal()
+        Using s As New Session()
+            s.Key("1000") : s.Press(s.Calc.plus) : s.Key("5") : s.Press(s.Calc.Interest) : s.Key("2") : s.Press(s.Calc.equal)
+            Assert.Equal({"i    2 pds. (= $ 102.50)", "-----------", "=  $ 1,102.50  balance."}, s.Tape.Skip(s.Tape.Length - 4).Take(3))
+            s.Key("1000") : s.Press(s.Calc.plus) : s.Key("5") : s.Press(s.Calc.Interest, s.Calc.chkcurrency) : s.Key("2") : s.Press(s.Calc.equal)
+            Assert.Equal({"i 2 pds. (= 102.5)", "-----------", "=  1102.5  balance."}, s.Tape.Skip(s.Tape.Length - 4).Take(3))
         End Using
     End Sub
 
@@ -67,6 +80,8 @@ Public Class KeyAndMenuTests
         Using s As New Session()
             s.Type("!H2O") : s.Press(s.Calc.equal)
             Assert.Equal({"H   1.007947 x 2", "O   15.99943 x 1", "------------", "18.015324 g/mol", ""}, s.Tape.Skip(s.Tape.Length - 5))
+            s.Press(s.Calc.clear) : s.Type("!H2O))") : s.Press(s.Calc.equal)
+            Assert.Equal("Incorrect Formula.", s.Tape(s.Tape.Length - 2))
         End Using
     End Sub
 

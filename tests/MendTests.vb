@@ -12,6 +12,10 @@ Public Class MendTests
             s.Calc.BarGraph.PerformClick()
             Assert.Contains("Data Points= 3", s.Tape)
             Assert.DoesNotContain("Bad data set.", s.Tape)
+            File.WriteAllText(Path.Combine(s.Folder, "bars2.txt"), "1" & vbCrLf & "3" & vbCrLf)
+            s.OnFileDialog("bars2.txt")
+            s.Calc.BarGraph.PerformClick()
+            Assert.Equal({"Data Points= 2", "Data Mean= 2", "Std. Dev.= 1", "Largest Value= 3", "Smallest Value= 1"}, s.Tape.Skip(s.Tape.Length - 6).Take(5))
         End Using
     End Sub
 
@@ -22,6 +26,8 @@ Public Class MendTests
             s.Key("3") : s.Press(s.Calc.addmemory, s.Calc.clear)
             s.Key("2") : s.Press(s.Calc.submemory)
             Assert.Equal("6", CStr(s.Calc.Mem.Items(0)).Trim())
+            s.Press(s.Calc.memdown, s.Calc.clear) : s.Type("rent 12-16") : s.Press(s.Calc.setmemory, s.Calc.clear, s.Calc.readmemory)
+            Assert.Equal("12", s.Calc.Display.Text)
         End Using
     End Sub
 
@@ -55,6 +61,21 @@ Public Class MendTests
     End Sub
 
     <Fact>
+    Public Sub ComplexAndPolarFactorsOfACurrencyProduct()
+        Using s As New Session()
+            ' The i and \ keys switch currency to Real, and the product keeps its first number.
+            s.Key("2") : s.Press(s.Calc.times) : s.Key("3") : s.Press(s.Calc.Bttni) : s.Key("4") : s.Press(s.Calc.equal)
+            Assert.Equal("= 6 +  i * (8)", s.Tape.Last(Function(l) l <> ""))
+            s.Press(s.Calc.clear) : s.Key("2") : s.Press(s.Calc.times) : s.Key("3") : s.Press(s.Calc.Bttni, s.Calc.equal)
+            Assert.Equal("= 6", s.Tape.Last(Function(l) l <> ""))
+        End Using
+        Using s As New Session()
+            s.Key("2") : s.Press(s.Calc.times) : s.Key("3") : s.Press(s.Calc.BttnP) : s.Key("30") : s.Press(s.Calc.equal)
+            Assert.Equal("= 6 \ 30°  polar", s.Tape.Last(Function(l) l <> ""))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ConstantInASumAndItsLabelAfterClear()
         Using s As New Session()
             s.Key("2") : s.Press(s.Calc.times) : s.Press(s.Calc.constants_Renamed) : s.Press(s.Calc.equal)
@@ -64,6 +85,12 @@ Public Class MendTests
             s.Key("2") : s.Press(s.Calc.plus) : s.Key("3") : s.Press(s.Calc.equal)
             Dim tape = s.Tape
             Assert.Equal("2", tape(Array.LastIndexOf(tape, "+ 3") - 1))
+            s.Press(s.Calc.memdown)
+            Do Until s.Calc.constants_Renamed.Text = "randL"
+                s.Press(s.Calc.cnstadv)
+            Loop
+            s.Press(s.Calc.constants_Renamed)
+            Assert.Equal("", CStr(s.Calc.Mem.Items(0)).Trim())
         End Using
     End Sub
 
@@ -82,6 +109,9 @@ Public Class MendTests
         Using s As New Session()
             s.Key("-2") : s.Trig("tan-1")
             Assert.StartsWith("-63.43", s.Calc.Display.Text)
+            s.Press(s.Calc.clear)
+            s.Key("1") : s.Trig("tan-1")
+            Assert.Equal("tan-1 1   (= 45°)", s.Tape.Last())
             s.Press(s.Calc.clear)
             s.Key("-2") : s.Trig("snh-1")
             Assert.StartsWith("-1.443", s.Calc.Display.Text)
@@ -112,11 +142,21 @@ Public Class MendTests
         Using s As New Session()
             s.Press(s.Calc.mean)
             s.Key("2") : s.Press(s.Calc.plus) : s.Key("4") : s.Press(s.Calc.plus) : s.Key("6") : s.Press(s.Calc.equal)
+            s.Press(s.Calc.clear, s.Calc.mean, s.Calc.mean)
+            s.Key("3") : s.Press(s.Calc.plus) : s.Key("-5") : s.Press(s.Calc.plus) : s.Key("4") : s.Press(s.Calc.plus)
+            Assert.Equal("+ $ 4.00  (s2 = 24.33)", s.Tape.Last())
+            s.Key("1") : s.Press(s.Calc.equal)
+            Assert.Equal("s2(pop.) = 12.19", s.Tape(s.Tape.Length - 2))
             s.Press(s.Calc.clear, s.Calc.regression)
             For Each point In {({"1", "2"}), ({"2", "4"}), ({"3", "6"})}
                 s.Key(point(0)) : s.Press(s.Calc.regression) : s.Key(point(1)) : s.Press(s.Calc.regression)
             Next
             Assert.Contains("m= 2   b= 0", s.Tape)
+            ' A prediction with the prompt erased takes X as 0.
+            s.Press(s.Calc.labelcmd)
+            For Each ch In "Select X." : s.Press(s.Calc.backspace) : Next
+            s.Press(s.Calc.equal)
+            Assert.Equal("X= 0:  Y= 0", s.Tape.Last())
             s.Press(s.Calc.clear)
             Data(s, "fit.txt", "1 3", "2 5", "3 7", "4 9")
             ' Stored fits from the menu, one after another without C.
@@ -158,6 +198,16 @@ Public Class MendTests
             s.OnFileDialog("m.txt")
             s.Calc.LoadMatrix.PerformClick()
             Assert.Contains("Determinant= -21", s.Tape)
+            Data(s, "tall.txt", "2 1", "1 3", "4 5")
+            s.OnFileDialog("tall.txt")
+            s.Calc.LoadMatrix.PerformClick()
+            Assert.Equal("Matrix not square.", s.Tape(s.Tape.Length - 2))
+            Data(s, "wide.txt", "1 2", String.Join(" ", Enumerable.Repeat("1", 32)))
+            s.OnFileDialog("wide.txt")
+            s.Calc.LoadMatrix.PerformClick()
+            s.OnFileDialog("m.txt")
+            s.Calc.LoadMatrix.PerformClick()
+            Assert.Equal({"Determinant= -21", "Trace= 2"}, s.Tape.Skip(s.Tape.Length - 11).Take(2))
             Assert.Equal({"1.  5     0", "2.  3     0", "3.  -2     0"}, s.Tape.SkipWhile(Function(l) Not l.StartsWith("Rt#  Value")).Skip(2).Take(3))
         End Using
     End Sub
@@ -183,6 +233,14 @@ Public Class MendTests
             Data(s, "bad.txt", "1 3", "2 x")
             Fit(s, ":A*x+B=", "bad.txt")
             Assert.Equal("bad data k=2", s.Calc.Display.Text)
+            Data(s, "empty.txt")
+            s.Press(s.Calc.clear)
+            Fit(s, ":A*x+B=", "empty.txt")
+            Assert.Equal("Bad data file.", s.Calc.Display.Text)
+            Data(s, "short.txt", "1 2 3", "4 5")
+            s.OnFileDialog("short.txt")
+            s.Calc.MulRegression.PerformClick()
+            Assert.Equal("/////Bad data file", s.Calc.Display.Text)
             Data(s, "xy.txt", "1 2", "3", "4 5")
             For pass = 1 To 2
                 s.OnFileDialog("xy.txt")
@@ -199,6 +257,15 @@ Public Class MendTests
                 s.Type("s" & slice & " " & slice & "%")
             Next
             Assert.Contains("s11", String.Join(" ", s.Tape))
+        End Using
+        ' A second file makes a pie of its own.
+        Using s As New Session()
+            Data(s, "p1.txt", "10 a", "30 b")
+            Data(s, "p2.txt", "1 c", "3 d")
+            For Each f In {"p1.txt", "p2.txt"}
+                s.OnFileDialog(f) : s.Calc.PieChart.PerformClick()
+            Next
+            Assert.Equal({"1  c  25%", "3  d  75%", "----------", "4"}, s.Tape.Skip(s.Tape.Length - 5).Take(4))
         End Using
     End Sub
 

@@ -97,6 +97,12 @@ Public Class Session
         Next
     End Sub
 
+    ''' <summary>Double-clicks the last tape line that reads as given.</summary>
+    Public Sub Recall(ByVal line As String)
+        Calc.papertape.SelectedIndex = Array.LastIndexOf(Tape, line)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Calc.papertape, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Scrolls the trigonometric key to the named function and presses it.</summary>
     Public Sub Trig(ByVal name As String)
         Do While Calc.trigfunction.Text <> name
