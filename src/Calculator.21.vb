@@ -191,8 +191,6 @@ Partial Public Class Calculator
 		' this routine pulls out all the characters in the ppertape which i do not want to be programmed in such
 		' as resets.  Therefor i am looking for the non symbols and #'s
 		
-		Dim p As Short
-		p = VB.Len(PTT)
 		PTT = Trim(PTT)
 		
 		' At most two leading operator or marker characters are dropped.
