@@ -1,7 +1,7 @@
 Partial Public Class Calculator
     Inherits System.Windows.Forms.Form
 
-    Sub growarray(ByRef tapelist, ByVal oldsize, ByVal check)
+    Sub growarray(ByRef tapelist() As String, ByVal oldsize As Integer, ByVal check As Integer)
         Dim small As Short
         ReDim holder(oldsize)
         For small = 0 To oldsize
@@ -13,7 +13,7 @@ Partial Public Class Calculator
         Next
     End Sub
 
-    Sub myredim(ByRef holder)
+    Sub myredim(ByRef holder() As String)
         ReDim holder(50)
     End Sub
 

@@ -282,4 +282,16 @@ Public Class MendTests
             Assert.Equal({"No Registration.", "No Registration.", "Check name and code."}, s.Tape.Skip(s.Tape.Length - 3))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TapeArraysGrowAndResizeInTheCallersHands()
+        Using s As New Session()
+            Dim tape() As String = {"a", "b", "c"}
+            s.Calc.growarray(tape, 2, 10)
+            Assert.Equal(11, tape.Length)
+            Assert.Equal("c", tape(2))
+            s.Calc.myredim(tape)
+            Assert.Equal(51, tape.Length)
+        End Using
+    End Sub
 End Class
