@@ -22,7 +22,7 @@ Partial Public Class Calculator
             ' closing2 is 1 only while labelcmd_Click runs here and is 0 again before the summary
             ' is listed.
             closing2 = 1
-            Call labelcmd_Click(abcd, efgh)
+            Call labelcmd_Click(nosender, noargs)
             closing2 = 0
             TimeStampPostLabel.Checked = False
             labelcmd.BackColor = System.Drawing.SystemColors.Control
@@ -70,10 +70,10 @@ Partial Public Class Calculator
         ' value.
         testvstore = CShort(Decimalplaces.Text)
         Decimalplaces.Text = 1
-        Call ChkCurrency_Click(abcd, efgh)
+        Call ChkCurrency_Click(nosender, noargs)
         test2 = processnumber1(Str(test2))
         Decimalplaces.Text = testvstore - 1
-        Call ChkCurrency_Click(abcd, efgh)
+        Call ChkCurrency_Click(nosender, noargs)
         liste("v = " & test2)
         liste("['v' must = 0.] ")
         If slashes <> "" Then liste("Div/0= " & slashes)
@@ -92,7 +92,7 @@ Partial Public Class Calculator
         x1x1 = Str(x)
         super = 1
         skip = 1
-        Call UserFunction_Click(abcd, efgh)
+        Call UserFunction_Click(nosender, noargs)
         skip = 0
         super = 0
         ' On overflow the function returns its default value and nothing is read from Display.
@@ -101,8 +101,8 @@ Partial Public Class Calculator
         calculateequation = CDbl(Display.Text)
     End Function
     Private Sub DoubleClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DoubleClear.Click
-        Call clear_Click(abcd, efgh)
-        Call ClearList_Click(abcd, efgh)
+        Call clear_Click(nosender, noargs)
+        Call ClearList_Click(nosender, noargs)
     End Sub
     Function processcomplex(ByVal complexstring As Object)
         Dim length2 As Short
@@ -280,7 +280,7 @@ Partial Public Class Calculator
         trigfunction.Text = "tan-1"
         Display.Text = POLtheta
         super = 1
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
         super = 0
         Trigfunc = Trim(Display.Text)
         ' For a negative real part the angle turns by 180 towards the sign of the imaginary part,

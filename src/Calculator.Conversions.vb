@@ -193,7 +193,7 @@ Partial Public Class Calculator
                     ' Decimalplaces holds.
                     If iii = 0 Then
                         Decimalplaces.Text = "1"
-                        Call ChkCurrency_Click(abcd, efgh)
+                        Call ChkCurrency_Click(nosender, noargs)
                         iii = 1 '1 means option button is selected]
                     End If
 

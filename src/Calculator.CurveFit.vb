@@ -322,7 +322,7 @@ Partial Public Class Calculator
 
                         liste("   No File Requested.")
                         liste(" ")
-                        clear_Click(abcd, efgh)
+                        clear_Click(nosender, noargs)
 
                         Exit Sub
 
@@ -393,7 +393,7 @@ Partial Public Class Calculator
                                 xpresent = 0
                                 super = 1
                                 skip = 1
-                                UserFunction_Click(abcd, efgh)
+                                UserFunction_Click(nosender, noargs)
                                 skip = 0
                                 super = 0
                                 fitvalue = Display.Text

@@ -17,12 +17,12 @@ Partial Public Class Calculator
             ' A currency value with complex or polar input active goes through the currency check
             ' before anything else.
             If Label4.Text = "Currency" And (iACTIVE = 1 Or pACTIVE = 1) Then
-                ChkCurrency_Click(abcd, efgh)
+                ChkCurrency_Click(nosender, noargs)
             End If
             ' A leading "!" marks a molecular-weight entry, which never reaches the arithmetic
             ' below.
             If VB.Left(Trim(fulldisplay), 1) = "!" Then
-                MolecularWt_Click(abcd, efgh)
+                MolecularWt_Click(nosender, noargs)
                 Exit Sub
             End If
             ' Clock-time entry is converted before any arithmetic. TIMlock suppresses this
@@ -33,7 +33,7 @@ Partial Public Class Calculator
             If myfunction <> "" Then sumofsquares() : Exit Sub
 
             If unlock = 1 Then sumofsquares() : Exit Sub
-            If equation <> "" Then ENTER_Click(abcd, efgh) : Exit Sub
+            If equation <> "" Then ENTER_Click(nosender, noargs) : Exit Sub
 
             ' A leading ":" selects a user function. If any letter of alphabet appears in the
             ' entry, it is handled as an unlocked sum of squares instead.
@@ -44,7 +44,7 @@ Partial Public Class Calculator
                         If Mid(alphabet, i, 1) = Mid(Trim(fulldisplay), j, 1) Then unlock = 1 : sumofsquares() : Exit Sub
                     Next j
                 Next i
-                UserFunction_Click(abcd, efgh)
+                UserFunction_Click(nosender, noargs)
                 Exit Sub
             End If
 
@@ -52,14 +52,14 @@ Partial Public Class Calculator
             ' keeps it from running again.
             If xpresent = 1 And lockout2 = 1 Then 'detects when 'X' is active in an open UserFunction.
                 lockout2 = 2
-                UserFunction_Click(abcd, efgh)
+                UserFunction_Click(nosender, noargs)
                 Exit Sub
             End If
 
             ' changeenter picks the stage: 0 runs the click handler that starts the regression, 1
             ' runs the routine that continues it.
-            If operation = "reg" And changeenter = 0 Then regression_Click(abcd, efgh) : Exit Sub
-            If operation = "Mreg" And changeenter = 0 Then multipleregression_Click(abcd, efgh) : Exit Sub
+            If operation = "reg" And changeenter = 0 Then regression_Click(nosender, noargs) : Exit Sub
+            If operation = "Mreg" And changeenter = 0 Then multipleregression_Click(nosender, noargs) : Exit Sub
             If operation = "reg" And changeenter = 1 Then regression2() : Exit Sub
             If operation = "Mreg" And changeenter = 1 Then regressionMultiple() : Exit Sub
 
@@ -476,7 +476,7 @@ Partial Public Class Calculator
                         If eror <> 0 Then Exit Sub
                         If iACTIVE = 0 And pACTIVE = 0 Then
                             ' Real results above 1e300 clear the calculator and stop.
-                            If CDbl(DT) > "1e+300" Then goeror = 2 : liste("Overflow. Exit.") : clear_Click(abcd, efgh) : Exit Sub
+                            If CDbl(DT) > "1e+300" Then goeror = 2 : liste("Overflow. Exit.") : clear_Click(nosender, noargs) : Exit Sub
                         End If
                     End If
                 End If

@@ -274,7 +274,7 @@ Partial Public Class Calculator
 		
 		' A menu cannot start while an arithmetic operation is pending.
 		If operation <> "" Then Exit Sub
-		clear_Click(abcd, efgh)
+		clear_Click(nosender, noargs)
 		ENTER.Visible = True
 		equation = dummy1
 		Display.Text = dummy2
@@ -398,7 +398,7 @@ Partial Public Class Calculator
 		If eror Then Exit Sub
 		
 		If operation <> "" Then Exit Sub
-		clear_Click(abcd, efgh)
+		clear_Click(nosender, noargs)
 		ENTER.Visible = True
 		equation = dummy1
 		quad = dummy3
@@ -417,7 +417,7 @@ Partial Public Class Calculator
 			End If
 			If VB.Left(VB.Trim(equationstring), 1) <> ":" Then
 				liste("-- Leading Colon Required --")
-				clear_Click(abcd, efgh)
+				clear_Click(nosender, noargs)
 				Exit Sub
 			End If
 			liste("")
@@ -507,31 +507,31 @@ Partial Public Class Calculator
 	
 	Private Sub DecBalvSL_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DecBalvSL.Click
 		Decimalplaces.Text = "1"
-		ChkCurrency_Click(abcd, efgh)
+		ChkCurrency_Click(nosender, noargs)
 		equationsender2("depreciation", "Asset Cost", "cost", "decbalvsl", "Depreciation- DB vs. SL")
 	End Sub
 	
 	Private Sub decliningbalance_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles decliningbalance.Click
 		Decimalplaces.Text = "1"
-		ChkCurrency_Click(abcd, efgh)
+		ChkCurrency_Click(nosender, noargs)
 		equationsender2("depreciation", "Asset Cost", "cost", "decliningbalance", "Depreciation-Declining Bal")
 	End Sub
 	
 	Private Sub SumYearsDeprec_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SumYearsDeprec.Click
 		Decimalplaces.Text = "1"
-		ChkCurrency_Click(abcd, efgh)
+		ChkCurrency_Click(nosender, noargs)
 		equationsender2("depreciation", "Asset Cost", "cost", "sumyears", "Depreciation - Sum Years")
 	End Sub
 	
 	Private Sub SLdepreciation_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SLdepreciation.Click
 		Decimalplaces.Text = "1"
-		ChkCurrency_Click(abcd, efgh)
+		ChkCurrency_Click(nosender, noargs)
 		equationsender2("depreciation", "Asset Cost", "cost", "SL", "Depreciation - Straight Line")
 	End Sub
 	
 	Private Sub BondPrice_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BondPrice.Click
 		Decimalplaces.Text = "1"
-		ChkCurrency_Click(abcd, efgh)
+		ChkCurrency_Click(nosender, noargs)
 		equationsender2("bondprice", "Sttlmnt Date", "SDT", "cash", "Bond Price Calculation")
 	End Sub
 	
@@ -539,7 +539,7 @@ Partial Public Class Calculator
 	Private Sub CashFlow_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CashFlow.Click
 		checkexpected = 5
 		Decimalplaces.Text = "1"
-		ChkCurrency_Click(abcd, efgh)
+		ChkCurrency_Click(nosender, noargs)
 		equationsender2("cashflow", "Initial Entry", "CF0", "cash", "Net Present Value and IRR")
 	End Sub
 	
@@ -560,7 +560,7 @@ Partial Public Class Calculator
 		equationstring = finalfulldisplay
 		usercurver = equationstring
 		
-		If memory(memset) = "" Then setmemory_Click(abcd, efgh)
+		If memory(memset) = "" Then setmemory_Click(nosender, noargs)
 		
 		' If processing left no equation, the menu is not started.
 		If usercurver = "" Then Exit Sub
@@ -626,7 +626,7 @@ Partial Public Class Calculator
 		' meancount is saved around clear_Click so the count of entered data survives into this
 		' menu.
 		carrypast = meancount
-		clear_Click(abcd, efgh)
+		clear_Click(nosender, noargs)
 		meancount = carrypast
 		carrypast = 0
 		ENTER.Visible = True

@@ -9,56 +9,56 @@ Partial Public Class Calculator
         scrll = 6
         ' This mean_Click call runs before the dialog opens, so it still happens when the user
         ' cancels.
-        mean_Click(abcd, efgh)
+        mean_Click(nosender, noargs)
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             Select Case dataction
                 Case "LReg"
                     liste("Data loaded from ")
                     fiile = getfileonly(OpenFileDialog1.FileName)
                     liste("File: " & fiile)
-                    regression_Click(abcd, efgh)
+                    regression_Click(nosender, noargs)
                 Case "MReg"
                     liste("Data loaded from ")
                     fiile = getfileonly(OpenFileDialog1.FileName)
                     liste("File: " & fiile)
-                    multipleregression_Click(abcd, efgh)
+                    multipleregression_Click(nosender, noargs)
 
                 ' These cases differ only in how many more times mean_Click runs after the
                 ' call made before the dialog: none for add, one for mean, up to six for mode.
                 ' Keep the counts and the order as they are.
                 Case "add" 'statistical data file assumed
                 Case "mean" 'statistical data file assumed
-                    mean_Click(abcd, efgh)
+                    mean_Click(nosender, noargs)
                 Case "var" 'statistical data file assumed
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
                 Case "stddev" 'statistical data file assumed
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
                 Case "rms" 'statistical data file assumed
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
                 Case "med" 'statistical data file assumed
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
                 Case "mode" 'statistical data file assumed
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
-                    mean_Click(abcd, efgh)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
+                    mean_Click(nosender, noargs)
 
                 Case "UDF"
                     processequation(Display.Text)
                     Display.Text = finalfulldisplay
-                    UserFunction_Click(abcd, efgh)
+                    UserFunction_Click(nosender, noargs)
                     ' UDF goes on when either x is present or memoryX is nonzero. This exit
                     ' comes before the file is opened, so there is nothing to close.
                     If (xpresent = 0) And (memoryX = 0) Then
@@ -68,7 +68,7 @@ Partial Public Class Calculator
                 Case "UDF2"
                     processequation(Display.Text)
                     Display.Text = finalfulldisplay
-                    UserFunction_Click(abcd, efgh)
+                    UserFunction_Click(nosender, noargs)
                     If (xpresent = 0) Or (ypresent = 0) Then
                         Display.Text = "X & Y needed."
                         Exit Sub
@@ -77,27 +77,27 @@ Partial Public Class Calculator
                 Case "GRmean"
                     fiile = getfileonly(OpenFileDialog1.FileName)
                     liste("File: " & fiile)
-                    Meangroup2_Click(abcd, efgh)
+                    Meangroup2_Click(nosender, noargs)
                 Case "GRvar"
                     fiile = getfileonly(OpenFileDialog1.FileName)
                     liste("File: " & fiile)
-                    VarianceGroup2_Click(abcd, efgh)
+                    VarianceGroup2_Click(nosender, noargs)
                 Case "GRstddev"
                     fiile = getfileonly(OpenFileDialog1.FileName)
                     liste("File: " & fiile)
-                    StdDevGroup2_Click(abcd, efgh)
+                    StdDevGroup2_Click(nosender, noargs)
                 Case "GRrms"
                     fiile = getfileonly(OpenFileDialog1.FileName)
                     liste("File: " & fiile)
-                    RMSgroup2_Click(abcd, efgh)
+                    RMSgroup2_Click(nosender, noargs)
                 Case "GRmed"
                     fiile = getfileonly(OpenFileDialog1.FileName)
                     liste("File: " & fiile)
-                    mediangroup2_Click(abcd, efgh)
+                    mediangroup2_Click(nosender, noargs)
                 Case "GRmode"
                     fiile = getfileonly(OpenFileDialog1.FileName)
                     liste("File: " & fiile)
-                    modegroup2_Click(abcd, efgh)
+                    modegroup2_Click(nosender, noargs)
                 Case "matrix"
             End Select
 
@@ -356,7 +356,7 @@ Partial Public Class Calculator
                             Display.Text = inputline
                             ' Each numeric value is added through plus_Click. Values already
                             ' added stay when a later line is rejected.
-                            plus_Click(abcd, efgh)
+                            plus_Click(nosender, noargs)
                         Else
                             Display.Text = "Bad Data File"
                             FileClose()
@@ -377,7 +377,7 @@ Partial Public Class Calculator
                             'numeric values followed by tab or space
                             Display.Text = Trim(Strings.Left(inputline, findposition - 1))
                             If IsNumeric(Display.Text) Then
-                                ENTER_Click(abcd, efgh)
+                                ENTER_Click(nosender, noargs)
                             Else
                                 Display.Text = "Bad Data File"
                                 FileClose()
@@ -390,7 +390,7 @@ Partial Public Class Calculator
                             operationexecute = 0
                             Display.Text = Trim(Strings.Right(inputline, lengthoffile - findposition))
                             If IsNumeric(Display.Text) Then
-                                ENTER_Click(abcd, efgh)
+                                ENTER_Click(nosender, noargs)
                             Else
                                 Display.Text = "Bad Data File"
                                 FileClose()
@@ -400,7 +400,7 @@ Partial Public Class Calculator
                         Else
                             If IsNumeric(inputline) Then
                                 Display.Text = inputline
-                                ENTER_Click(abcd, efgh)
+                                ENTER_Click(nosender, noargs)
 
                             Else
                                 Display.Text = "Bad Data File"
@@ -418,7 +418,7 @@ Partial Public Class Calculator
                         If (xpresent = 1) And (ypresent = 0) Then
                             If IsNumeric(inputline) Then
                                 Display.Text = inputline
-                                UserFunction_Click(abcd, efgh)
+                                UserFunction_Click(nosender, noargs)
                             Else
                                 Display.Text = "Bad Data File"
                                 FileClose()
@@ -438,7 +438,7 @@ Partial Public Class Calculator
                                 'numeric values followed by tab or space
                                 Display.Text = Trim(Strings.Left(inputline, findposition - 1))
                                 If IsNumeric(Display.Text) Then
-                                    UserFunction_Click(abcd, efgh)
+                                    UserFunction_Click(nosender, noargs)
                                 Else
                                     Display.Text = "Bad Data File"
                                     FileClose()
@@ -449,7 +449,7 @@ Partial Public Class Calculator
                                 Display.Text = Trim(Strings.Right(inputline, lengthoffile - findposition))
                                 If IsNumeric(Display.Text) Then
 
-                                    UserFunction_Click(abcd, efgh)
+                                    UserFunction_Click(nosender, noargs)
                                 Else
                                     Display.Text = "Bad Data File"
                                     FileClose()
@@ -459,7 +459,7 @@ Partial Public Class Calculator
                             Else
                                 If IsNumeric(inputline) Then
                                     Display.Text = inputline
-                                    UserFunction_Click(abcd, efgh)
+                                    UserFunction_Click(nosender, noargs)
 
                                 Else
                                     Display.Text = "Bad Data File"
@@ -485,8 +485,8 @@ Partial Public Class Calculator
                                 inputsupport()
                                 Display.Text = Trim(Strings.Left(inputline, findposition - 1))
                                 If IsNumeric(Display.Text) Then
-                                    If dataction = "LReg" Then regression_Click(abcd, efgh)
-                                    If dataction = "MReg" Then multipleregression_Click(abcd, efgh)
+                                    If dataction = "LReg" Then regression_Click(nosender, noargs)
+                                    If dataction = "MReg" Then multipleregression_Click(nosender, noargs)
                                 Else
                                     Display.Text = "Bad Data File"
                                     FileClose()
@@ -496,7 +496,7 @@ Partial Public Class Calculator
                                 Display.Text = Trim(Strings.Right(inputline, lengthoffile - findposition))
                                 If dataction = "LReg" Then
                                     If IsNumeric(Display.Text) = True Then
-                                        regression_Click(abcd, efgh)
+                                        regression_Click(nosender, noargs)
                                     Else
                                         ' For LReg, a bad second value shows "Non-numeric"
                                         ' rather than "Bad Data File".
@@ -520,7 +520,7 @@ Partial Public Class Calculator
                                     Display.Text = Trim(Strings.Left(inputline, findposition - 1))
 
                                     If IsNumeric(Display.Text) = True Then
-                                        multipleregression_Click(abcd, efgh)
+                                        multipleregression_Click(nosender, noargs)
                                     Else
                                         Display.Text = "Non-numeric"
                                         FileClose()
@@ -530,7 +530,7 @@ Partial Public Class Calculator
                                     inputsupport()
                                     Display.Text = Trim(Strings.Right(inputline, lengthoffile - findposition))
                                     If IsNumeric(Display.Text) = True Then
-                                        multipleregression_Click(abcd, efgh)
+                                        multipleregression_Click(nosender, noargs)
                                     Else
                                         Display.Text = "Non-numeric"
                                         FileClose()
@@ -542,8 +542,8 @@ Partial Public Class Calculator
                             If IsNumeric(inputline) Then
                                 inputsupport()
                                 Display.Text = inputline
-                                If dataction = "LReg" Then regression_Click(abcd, efgh)
-                                If dataction = "MReg" Then multipleregression_Click(abcd, efgh)
+                                If dataction = "LReg" Then regression_Click(nosender, noargs)
+                                If dataction = "MReg" Then multipleregression_Click(nosender, noargs)
                             Else
                                 Display.Text = "Bad Data File"
                                 FileClose()
@@ -564,7 +564,7 @@ Partial Public Class Calculator
             liste(" ")
             ' A cancelled dialog clears the calculator after the mean_Click call above has
             ' already run.
-            clear_Click(abcd, efgh)
+            clear_Click(nosender, noargs)
         End If
 
         Exit Sub

@@ -185,160 +185,160 @@ Partial Public Class Calculator
 #Region "constants"
     ''' <summary>
     ''' Every constant entry follows the same order. It sets the button caption, copies it into
-    ''' constantshold, then calls constants_Renamed_Click directly with abcd and efgh as sender and
-    ''' event arguments. abcd is an Integer and starts at 0, and efgh is an Object that starts as
+    ''' constantshold, then calls constants_Renamed_Click directly with nosender and noargs as sender and
+    ''' event arguments. nosender is an Integer and starts at 0, and noargs is an Object that starts as
     ''' Nothing.
     ''' </summary>
     Private Sub mu0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mu0.Click
         constants_Renamed.Text = "mu0"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub pipipi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pipipi.Click
         constants_Renamed.Text = "pi"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Planck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Planck.Click
 
         constants_Renamed.Text = "h"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Avogadro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Avogadro.Click
 
         constants_Renamed.Text = "mol"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub natloge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles natloge.Click
         constants_Renamed.Text = "e"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Light_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Light.Click
 
         constants_Renamed.Text = "c"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub GravConst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GravConst.Click
 
         constants_Renamed.Text = "G"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Boltzman_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Boltzman.Click
 
         constants_Renamed.Text = "k"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub GasConst1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GasConst1.Click
 
         constants_Renamed.Text = "R"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub GasConst2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GasConst2.Click
 
         constants_Renamed.Text = "R2"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Coulomb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Coulomb.Click
 
         constants_Renamed.Text = "Coulomb"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Electron_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Electron.Click
 
         constants_Renamed.Text = "electron"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub MassElec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MassElec.Click
 
         constants_Renamed.Text = "masselec"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub AMU_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AMU.Click
 
         constants_Renamed.Text = "amu"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Permit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Permit.Click
 
         constants_Renamed.Text = "permit"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub EarthGrav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EarthGrav.Click
 
         constants_Renamed.Text = "earthgrav"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Proton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Proton.Click
 
         constants_Renamed.Text = "proton"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Neutron_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Neutron.Click
 
         constants_Renamed.Text = "neutron"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Randnum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Randnum.Click
 
         constants_Renamed.Text = "rand"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub RandomLetters_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RandomLetters.Click
 
         constants_Renamed.Text = "randL"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Rydberg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rydberg.Click
 
         constants_Renamed.Text = "rydberg"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Faraday_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Faraday.Click
 
         constants_Renamed.Text = "faraday"
         constantshold = constants_Renamed.Text
 
-        Call constants_Renamed_Click(abcd, efgh)
+        Call constants_Renamed_Click(nosender, noargs)
     End Sub
 #End Region
 
@@ -352,133 +352,133 @@ Partial Public Class Calculator
         Conversion_Renamed.Text = "log"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Ln_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Ln.Click
         Conversion_Renamed.Text = "ln"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub TentoX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TentoX.Click
         Conversion_Renamed.Text = "10^"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub etox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles etox.Click
         Conversion_Renamed.Text = "e^"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub Factorial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Factorial.Click
         Conversion_Renamed.Text = "n!"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub degFtoC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles degFtoC.Click
         Conversion_Renamed.Text = "°F>C"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub degCtoF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles degCtoF.Click
         Conversion_Renamed.Text = "°C>F"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub degCtoK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles degCtoK.Click
         Conversion_Renamed.Text = "°C>K"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub KtodegC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KtodegC.Click
         Conversion_Renamed.Text = "K>°C"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub FTtoMTRS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FTtoMTRS.Click
         Conversion_Renamed.Text = "'>m"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub MTRStoFT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MTRStoFT.Click
         Conversion_Renamed.Text = "m>'"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub LTRStoQRTS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LTRStoQRTS.Click
         Conversion_Renamed.Text = "l>q"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub QRTStoLTRS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QRTStoLTRS.Click
         Conversion_Renamed.Text = "q>l"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub KGtoLBS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KGtoLBS.Click
         Conversion_Renamed.Text = "k>p"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub LBStoKG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LBStoKG.Click
         Conversion_Renamed.Text = "p>k"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub DEGtoRAD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DEGtoRAD.Click
         Conversion_Renamed.Text = "°>r"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub RADtoDEG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RADtoDEG.Click
         Conversion_Renamed.Text = "r>°"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub CALtoJLE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CALtoJLE.Click
         Conversion_Renamed.Text = "c>J"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub JLEtoCAL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JLEtoCAL.Click
         Conversion_Renamed.Text = "J>c"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub ATMtoPAS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ATMtoPAS.Click
         Conversion_Renamed.Text = "a>P"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub PAStoATM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PAStoATM.Click
         Conversion_Renamed.Text = "P>a"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
     Private Sub DECtoMinSec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DECtoMinSec.Click
         Conversion_Renamed.Text = "dms"
         conversionhold = Conversion_Renamed.Text
 
-        Call Conversion_Renamed_Click(abcd, efgh)
+        Call Conversion_Renamed_Click(nosender, noargs)
     End Sub
 
 #End Region
@@ -493,35 +493,35 @@ Partial Public Class Calculator
         trigfunction.Text = "sin"
         trigfunctionhold = trigfunction.Text
 
-        Call trigfunction_Click(abcd, efgh)
+        Call trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub COS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COS.Click
 
         trigfunction.Text = "cos"
         trigfunctionhold = trigfunction.Text
 
-        Call trigfunction_Click(abcd, efgh)
+        Call trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub TAN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TAN.Click
 
         trigfunction.Text = "tan"
         trigfunctionhold = trigfunction.Text
 
-        Call trigfunction_Click(abcd, efgh)
+        Call trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub SINone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SINone.Click
 
         trigfunction.Text = "sin-1"
         trigfunctionhold = trigfunction.Text
 
-        Call trigfunction_Click(abcd, efgh)
+        Call trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub COSone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles COSone.Click
 
         trigfunction.Text = "cos-1"
         trigfunctionhold = trigfunction.Text
 
-        Call trigfunction_Click(abcd, efgh)
+        Call trigfunction_Click(nosender, noargs)
     End Sub
 
 #End Region

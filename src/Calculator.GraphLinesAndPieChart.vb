@@ -39,7 +39,7 @@ Partial Public Class Calculator
                 skip = 1
                 ' The super and skip flags are set only around this call, and the result is read
                 ' back from Display.Text.
-                UserFunction_Click(abcd, efgh)
+                UserFunction_Click(nosender, noargs)
                 skip = 0
                 super = 0
 
@@ -155,7 +155,7 @@ Partial Public Class Calculator
     End Sub
 #Region "BarGraph"
     Private Sub DisplayBARGRAPH_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisplayBARGRAPH.Click
-        BarGraph_Click(abcd, efgh)
+        BarGraph_Click(nosender, noargs)
     End Sub
     Sub loadBAR(ByVal entry)
         ' Tells PieChart to reuse the data in memory instead of opening a file.
@@ -172,12 +172,12 @@ Partial Public Class Calculator
         If Ypoint(bars) > ymax Then ymax = Ypoint(bars)
         If Ypoint(bars) < ymin Then ymin = Ypoint(bars)
         ' Every new entry redraws the whole graph.
-        BarGraph_Click(abcd, efgh)
+        BarGraph_Click(nosender, noargs)
     End Sub
 #End Region
 #Region "Pie Chart"
     Private Sub DisplaybyPieChart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisplaybyPieChart.Click
-        PieChart_Click(abcd, efgh)
+        PieChart_Click(nosender, noargs)
     End Sub
     Private Sub PieChart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PieChart.Click
         Dim s As String

@@ -140,7 +140,7 @@ jgf:
 				firstnumberc = 0
 			End If
 			Decimalplaces.Text = "1"
-			Call ChkCurrency_Click(abcd, efgh)
+			Call ChkCurrency_Click(nosender, noargs)
 			If preprint = 0 Then
 				If closepare = 0 Then
 					If memread = 1 Then
@@ -324,7 +324,7 @@ jgf:
 				If CDbl(firstnumber) < 0 Or CDbl(firstnumberc) < 0 Then
 					If Int(CDbl(Display.Text)) <> CDbl(Display.Text) Then
 						If Label4.Text = "Currency" Then
-							Call ChkCurrency_Click(abcd, efgh)
+							Call ChkCurrency_Click(nosender, noargs)
 						End If
 						startint = findpos2(Display.Text, ".")
 						If startint = 0 Then

@@ -24,28 +24,28 @@ Partial Public Class Calculator
         If eror = 0 And BASEset.Text = "hex" Then
             Select Case e.KeyChar
 
-                Case "1" : bttn1_Click(abcd, efgh)
-                Case "2" : bttn2_Click(abcd, efgh)
-                Case "3" : bttn3_Click(abcd, efgh)
-                Case "4" : bttn4_Click(abcd, efgh)
-                Case "5" : bttn5_Click(abcd, efgh)
-                Case "6" : bttn6_Click(abcd, efgh)
-                Case "7" : bttn7_Click(abcd, efgh)
-                Case "8" : bttn8_Click(abcd, efgh)
-                Case "9" : bttn9_Click(abcd, efgh)
-                Case "0" : bttn0_Click(abcd, efgh)
+                Case "1" : bttn1_Click(nosender, noargs)
+                Case "2" : bttn2_Click(nosender, noargs)
+                Case "3" : bttn3_Click(nosender, noargs)
+                Case "4" : bttn4_Click(nosender, noargs)
+                Case "5" : bttn5_Click(nosender, noargs)
+                Case "6" : bttn6_Click(nosender, noargs)
+                Case "7" : bttn7_Click(nosender, noargs)
+                Case "8" : bttn8_Click(nosender, noargs)
+                Case "9" : bttn9_Click(nosender, noargs)
+                Case "0" : bttn0_Click(nosender, noargs)
                 Case "a" : inputsupport() : Display.Text = Display.Text & "A"
                 Case "b" : inputsupport() : Display.Text = Display.Text & "B"
                 Case "c" : inputsupport() : Display.Text = Display.Text & "C"
                 Case "d" : inputsupport() : Display.Text = Display.Text & "D"
                 Case "e" : inputsupport() : Display.Text = Display.Text & "E"
                 Case "f" : inputsupport() : Display.Text = Display.Text & "F"
-                Case "+" : plus_Click(abcd, efgh)
-                Case "*" : times_Click(abcd, efgh)
-                Case "-" : minus_Click(abcd, efgh)
-                Case "/" : divide_Click(abcd, efgh)
-                Case "=" : equal_Click(abcd, efgh)
-                Case "s" : plusminus_Click(abcd, efgh)
+                Case "+" : plus_Click(nosender, noargs)
+                Case "*" : times_Click(nosender, noargs)
+                Case "-" : minus_Click(nosender, noargs)
+                Case "/" : divide_Click(nosender, noargs)
+                Case "=" : equal_Click(nosender, noargs)
+                Case "s" : plusminus_Click(nosender, noargs)
 
             End Select
 
@@ -145,64 +145,64 @@ Partial Public Class Calculator
                 If IsNumeric(Display.Text) Or Display.Text = "." Or e1 = 2 _
                 Or e1 = 1 Or e1 = 3 Or e1 = 4 Or e1 = 5 Or e1 = 6 Then
                     Select Case e.KeyChar
-                        Case "1" : bttn1_Click(abcd, efgh)
-                        Case "2" : bttn2_Click(abcd, efgh)
-                        Case "3" : bttn3_Click(abcd, efgh)
-                        Case "4" : bttn4_Click(abcd, efgh)
-                        Case "5" : bttn5_Click(abcd, efgh)
-                        Case "6" : bttn6_Click(abcd, efgh)
-                        Case "7" : bttn7_Click(abcd, efgh)
-                        Case "8" : bttn8_Click(abcd, efgh)
-                        Case "9" : bttn9_Click(abcd, efgh)
-                        Case "0" : bttn0_Click(abcd, efgh)
+                        Case "1" : bttn1_Click(nosender, noargs)
+                        Case "2" : bttn2_Click(nosender, noargs)
+                        Case "3" : bttn3_Click(nosender, noargs)
+                        Case "4" : bttn4_Click(nosender, noargs)
+                        Case "5" : bttn5_Click(nosender, noargs)
+                        Case "6" : bttn6_Click(nosender, noargs)
+                        Case "7" : bttn7_Click(nosender, noargs)
+                        Case "8" : bttn8_Click(nosender, noargs)
+                        Case "9" : bttn9_Click(nosender, noargs)
+                        Case "0" : bttn0_Click(nosender, noargs)
                         ' ':' acts only when finished = 1; it clears and starts a time entry with
                         ' ':' in both Display and fulldisplay so the two stay in step.
                         Case ":" : If finished = 1 Then
-                            clear_Click(abcd, efgh)
+                            clear_Click(nosender, noargs)
                             inputsupport()
                             Display.Text = ":"
                             fulldisplay = ":"
                         End If
-                        Case "." : decimal_Renamed_Click(abcd, efgh)
+                        Case "." : decimal_Renamed_Click(nosender, noargs)
                         ' With useENTER = 1, '+' is taken as percent instead of addition.
                         Case "+" : If useENTER = 1 Then
-                            percent_Click(abcd, efgh)
+                            percent_Click(nosender, noargs)
                         Else
-                            plus_Click(abcd, efgh)
+                            plus_Click(nosender, noargs)
                         End If
-                        Case "*" : times_Click(abcd, efgh)
-                        Case "-" : minus_Click(abcd, efgh)
-                        Case "/" : divide_Click(abcd, efgh)
-                        Case "=" : equal_Click(abcd, efgh)
+                        Case "*" : times_Click(nosender, noargs)
+                        Case "-" : minus_Click(nosender, noargs)
+                        Case "/" : divide_Click(nosender, noargs)
+                        Case "=" : equal_Click(nosender, noargs)
                         ' dissen is a String, so each of these gates needs it to hold "True",
                         ' "False" or a number; other text raises InvalidCastException when the key
                         ' is pressed.
-                        Case "d" : If dissen Then X2function_Click(abcd, efgh)
-                        Case "q" : If dissen Then squareroot_Click(abcd, efgh)
-                        Case "v" : If dissen Then inverse_Click(abcd, efgh)
-                        Case "E" : exponent_Click(abcd, efgh)
-                        Case "e" : exponent_Click(abcd, efgh)
-                        Case "^" : If dissen Then ythpower_Click(abcd, efgh)
-                        Case "[" : If dissen Then OP_Click(abcd, efgh)
-                        Case "]" : If dissen Then CP_Click(abcd, efgh)
-                        Case "(" : OP_Click(abcd, efgh)
-                        Case ")" : If dissen Then CP_Click(abcd, efgh)
-                        Case "%" : If dissen Then percent_Click(abcd, efgh)
-                        Case "{" : If dissen Then OP_Click(abcd, efgh)
-                        Case "}" : If dissen Then CP_Click(abcd, efgh)
-                        Case "c" : clear_Click(abcd, efgh)
-                        Case "x" : ClearList_Click(abcd, efgh)
-                        Case "`" : negexp_Click(abcd, efgh)
-                        Case "i" : If dissen Then Bttni_Click(abcd, efgh)
-                        Case "\" : If dissen Then BttnP_Click(abcd, efgh)
-                        Case "j" : If dissen Then trigfunction_Click(abcd, efgh)
-                        Case "k" : If dissen Then Conversion_Renamed_Click(abcd, efgh)
-                        Case "s" : plusminus_Click(abcd, efgh)
-                        Case "b" : If dissen Then trigfunction_Click(abcd, efgh)
-                        Case "n" : If dissen Then Conversion_Renamed_Click(abcd, efgh)
+                        Case "d" : If dissen Then X2function_Click(nosender, noargs)
+                        Case "q" : If dissen Then squareroot_Click(nosender, noargs)
+                        Case "v" : If dissen Then inverse_Click(nosender, noargs)
+                        Case "E" : exponent_Click(nosender, noargs)
+                        Case "e" : exponent_Click(nosender, noargs)
+                        Case "^" : If dissen Then ythpower_Click(nosender, noargs)
+                        Case "[" : If dissen Then OP_Click(nosender, noargs)
+                        Case "]" : If dissen Then CP_Click(nosender, noargs)
+                        Case "(" : OP_Click(nosender, noargs)
+                        Case ")" : If dissen Then CP_Click(nosender, noargs)
+                        Case "%" : If dissen Then percent_Click(nosender, noargs)
+                        Case "{" : If dissen Then OP_Click(nosender, noargs)
+                        Case "}" : If dissen Then CP_Click(nosender, noargs)
+                        Case "c" : clear_Click(nosender, noargs)
+                        Case "x" : ClearList_Click(nosender, noargs)
+                        Case "`" : negexp_Click(nosender, noargs)
+                        Case "i" : If dissen Then Bttni_Click(nosender, noargs)
+                        Case "\" : If dissen Then BttnP_Click(nosender, noargs)
+                        Case "j" : If dissen Then trigfunction_Click(nosender, noargs)
+                        Case "k" : If dissen Then Conversion_Renamed_Click(nosender, noargs)
+                        Case "s" : plusminus_Click(nosender, noargs)
+                        Case "b" : If dissen Then trigfunction_Click(nosender, noargs)
+                        Case "n" : If dissen Then Conversion_Renamed_Click(nosender, noargs)
                         ' 'm' is swallowed so it never reaches the text fallback.
                         Case "m"
-                        Case "z" : If dissen Then pickmem_Click(abcd, efgh)
+                        Case "z" : If dissen Then pickmem_Click(nosender, noargs)
                     End Select
                 Else
                     ' Reached only when the display is neither a number nor a recognised prompt:
@@ -212,7 +212,7 @@ Partial Public Class Calculator
                         ' And binds tighter than Or, so '%' always goes to percent_Click, while
                         ' '+' does so only when useENTER = 1.
                         If useENTER = 1 And e.KeyChar = "+" Or e.KeyChar = "%" Then
-                            percent_Click(abcd, efgh)
+                            percent_Click(nosender, noargs)
                         Else
                             fulldisplay = fulldisplay & e.KeyChar
                             ' Only the last 13 characters are shown, e.g. a 15-character
@@ -233,7 +233,7 @@ Partial Public Class Calculator
                     If IsNumeric(Display.Text) Then
 
                     Else
-                        labelcmd_Click(abcd, efgh)
+                        labelcmd_Click(nosender, noargs)
                     End If
 
                 End If
@@ -257,48 +257,48 @@ Partial Public Class Calculator
                 ' eKC is set here because KeyDown fires before KeyPress, and Backspace also raises
                 ' a KeyPress; the flag stops calculator_keypress from appending that character to
                 ' fulldisplay, and it is reset there.
-                Case Keys.Back : eKC = 1 : backspace_Click(abcd, efgh)
+                Case Keys.Back : eKC = 1 : backspace_Click(nosender, noargs)
                 Case Keys.Enter
                     If IsNumeric(Display.Text) Then
 
                     Else
-                        labelcmd_Click(abcd, efgh)
+                        labelcmd_Click(nosender, noargs)
                     End If
                 ' F1 and F4 work without the dissen check; F2 and F3 need it.
-                Case Keys.F1 : setmemory_Click(abcd, efgh)
-                Case Keys.F2 : If dissen Then addmemory_Click(abcd, efgh)
-                Case Keys.F3 : If dissen Then submemory_Click(abcd, efgh)
-                Case Keys.F4 : readmemory_Click(abcd, efgh)
-                Case Keys.Insert : Savetape_Click(abcd, efgh)
+                Case Keys.F1 : setmemory_Click(nosender, noargs)
+                Case Keys.F2 : If dissen Then addmemory_Click(nosender, noargs)
+                Case Keys.F3 : If dissen Then submemory_Click(nosender, noargs)
+                Case Keys.F4 : readmemory_Click(nosender, noargs)
+                Case Keys.Insert : Savetape_Click(nosender, noargs)
                 ' Delete calls labelcmd_Click whatever the display holds, unlike Enter.
-                Case Keys.Delete : labelcmd_Click(abcd, efgh)
-                Case Keys.F5 : If dissen Then X2function_Click(abcd, efgh)
-                Case Keys.F6 : If dissen Then squareroot_Click(abcd, efgh)
-                Case Keys.F7 : If dissen Then inverse_Click(abcd, efgh)
-                Case Keys.F8 : If dissen Then ythpower_Click(abcd, efgh)
-                Case Keys.Prior : If dissen Then selectMem_Click(abcd, efgh)
-                Case Keys.Next : If dissen Then memdown_Click(abcd, efgh)
+                Case Keys.Delete : labelcmd_Click(nosender, noargs)
+                Case Keys.F5 : If dissen Then X2function_Click(nosender, noargs)
+                Case Keys.F6 : If dissen Then squareroot_Click(nosender, noargs)
+                Case Keys.F7 : If dissen Then inverse_Click(nosender, noargs)
+                Case Keys.F8 : If dissen Then ythpower_Click(nosender, noargs)
+                Case Keys.Prior : If dissen Then selectMem_Click(nosender, noargs)
+                Case Keys.Next : If dissen Then memdown_Click(nosender, noargs)
                 ' Home calls all three forward handlers in this order; End calls the matching
                 ' reverse ones.
                 Case Keys.Home
                     If dissen Then
 
-                        trigonometry_Click(abcd, efgh)
-                        ConversionAdv_Click(abcd, efgh)
-                        cnstadv_Click(abcd, efgh)
+                        trigonometry_Click(nosender, noargs)
+                        ConversionAdv_Click(nosender, noargs)
+                        cnstadv_Click(nosender, noargs)
                     End If
                 Case Keys.End
                     If dissen Then
 
-                        trigback_Click(abcd, efgh)
-                        conversionreverse_Click(abcd, efgh)
-                        cnstntreverse_Click(abcd, efgh)
+                        trigback_Click(nosender, noargs)
+                        conversionreverse_Click(nosender, noargs)
+                        cnstntreverse_Click(nosender, noargs)
                     End If
-                Case Keys.F9 : If dissen Then konstant_Click(abcd, efgh)
-                Case Keys.F10 : If dissen Then mean_Click(abcd, efgh)
-                Case Keys.F11 : If dissen Then regression_Click(abcd, efgh)
-                Case Keys.F12 : If dissen Then multipleregression_Click(abcd, efgh)
-                Case Keys.Escape : Exit_Renamed_Click(abcd, efgh)
+                Case Keys.F9 : If dissen Then konstant_Click(nosender, noargs)
+                Case Keys.F10 : If dissen Then mean_Click(nosender, noargs)
+                Case Keys.F11 : If dissen Then regression_Click(nosender, noargs)
+                Case Keys.F12 : If dissen Then multipleregression_Click(nosender, noargs)
+                Case Keys.Escape : Exit_Renamed_Click(nosender, noargs)
 
             End Select
 

@@ -80,7 +80,7 @@ Partial Public Class Calculator
             total = total + Val(entries(etotal))
             skipload = 1
             rw = rw - etotal + 1
-            PieChart_Click((abcd), (efgh))
+            PieChart_Click(nosender, noargs)
             Display.Text = ""
             fulldisplay = ""
         Else
@@ -183,7 +183,7 @@ badfile:
             If mean.Text = "stat" And BASEset.Text = "dec" And pLOCK <> 1 Then
                 ' A zero magnitude ends the press without adding the angle separator.
                 If Val(Display.Text) = 0 Then Exit Sub
-                If Label4.Text = "Currency" Then ChkCurrency_Click((abcd), (efgh)) : firstnumber = firstnumberc
+                If Label4.Text = "Currency" Then ChkCurrency_Click(nosender, noargs) : firstnumber = firstnumberc
                 inputsupport()
                 ' " \ " separates magnitude from angle; Bttni looks for "\" to recognise a polar
                 ' value.
@@ -218,7 +218,7 @@ badfile:
         Else
             If Not IsNumeric(Display.Text) Then Exit Sub
             If mean.Text = "stat" And BASEset.Text = "dec" And iLOCK <> 1 Then
-                If Label4.Text = "Currency" Then ChkCurrency_Click((abcd), (efgh)) : firstnumber = firstnumberc
+                If Label4.Text = "Currency" Then ChkCurrency_Click(nosender, noargs) : firstnumber = firstnumberc
                 inputsupport()
                 If Trim(Display.Text) = "" Then
                     Display.Text = "0i"

@@ -25,7 +25,7 @@ Partial Public Class Calculator
         liste(FormatDateTime(Now, DateFormat.GeneralDate))
         liste("  ---   ---   ---   ---")
         liste(" ")
-        ClearList_Click(abcd, efgh)
+        ClearList_Click(nosender, noargs)
         Dim fs, f3
         fs = CreateObject("Scripting.FileSystemObject")
         f3 = fs.getfile("PTarchive.txt")

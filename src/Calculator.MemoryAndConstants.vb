@@ -95,7 +95,7 @@ Partial Public Class Calculator
 			If BASEset.Text <> "dec" Then
 				Exit Sub
 			End If
-			If Label4.Text = "Currency" Then ChkCurrency_Click(abcd, efgh) : firstnumber = firstnumberc ' SUSPEND CURRENCY
+			If Label4.Text = "Currency" Then ChkCurrency_Click(nosender, noargs) : firstnumber = firstnumberc ' SUSPEND CURRENCY
 			If Len(Display.Text) > 0 And Display.Text <> "." Then
 				If finished = 0 Then
 					operationexecute = 0 : digitcount = 1 : callanswer = 0
@@ -345,7 +345,7 @@ Partial Public Class Calculator
 			If BASEset.Text <> "dec" Then Exit Sub
 			If eror <> 0 Then Exit Sub
 			' SUSPEND CURRENCY: a sum already begun goes on in Real, which keeps its own first number.
-			If Label4.Text = "Currency" Then ChkCurrency_Click(abcd, efgh) : firstnumber = firstnumberc
+			If Label4.Text = "Currency" Then ChkCurrency_Click(nosender, noargs) : firstnumber = firstnumberc
 			fixdecimal_Click()
 			' A constant is inserted only when no number is being typed.
 			If digitcount = 0 Then

@@ -56,7 +56,7 @@ Partial Public Class Calculator
         memset = memset - 1
         If memset = -1 Then memset = 9
 
-        selectMem_Click(abcd, efgh)
+        selectMem_Click(nosender, noargs)
 
 
         Input(1, baseincrement)
@@ -128,12 +128,12 @@ Partial Public Class Calculator
         ' 15.
         Decimalplaces.Text = Str(Val(Decimalplaces.Text) - 1)
         If Val(Decimalplaces.Text) = -1 Then Decimalplaces.Text = "15"
-        ChkCurrency_Click(abcd, efgh)
+        ChkCurrency_Click(nosender, noargs)
 
         Input(1, Label4.Text)
         If Trim(Label4.Text) = "Real" Then Label4.Text = "    " & Label4.Text
 
-        BASEset_Click(abcd, efgh)
+        BASEset_Click(nosender, noargs)
 
 
         Input(1, firstnumber)
@@ -516,7 +516,7 @@ err:
 
 		' While useENTER is set, the plus key acts as percent.
 		If useENTER = 1 Then
-            percent_Click(abcd, efgh)
+            percent_Click(nosender, noargs)
 			Exit Sub
 		End If
 

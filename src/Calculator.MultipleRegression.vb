@@ -4,7 +4,7 @@ Imports VB = Microsoft.VisualBasic
 Imports System
 Partial Public Class Calculator
     Inherits System.Windows.Forms.Form
-    Dim efgh As Object
+    Dim noargs As Object
 
     ''' <summary>
     ''' Rebuilds the shared form when none exists or it was disposed; the flag stays True only while
@@ -383,7 +383,7 @@ L0:
             If BASEset.Text <> "dec" Then Exit Sub
             If scrll <> 0 Then
                 scrll = 7
-                mean_Click(abcd, efgh)
+                mean_Click(nosender, noargs)
             End If
 
             ' The point arrays double when the point count reaches their bound, e.g. bloat 8 with

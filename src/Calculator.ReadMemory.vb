@@ -289,7 +289,7 @@ Partial Public Class Calculator
 		' parsing.
 		If memcolor(memset) = "oct" Or memcolor(memset) = "bin" Or memcolor(memset) = "hex" Or memcolor(memset) = "TIM" Then
 			Display.Text = ""
-			BASEset_Click(abcd, efgh)
+			BASEset_Click(nosender, noargs)
 			Display.Text = btr
 			digitcount = digitcount + 1
 			memread = 1
@@ -298,7 +298,7 @@ Partial Public Class Calculator
 		End If
 		If memcolor(memset) = "Cur" Then
 			baseincrement = 4
-			BASEset_Click(abcd, efgh)
+			BASEset_Click(nosender, noargs)
 			trimmer(btr)
 			btr = PTitem
 		End If
@@ -482,7 +482,7 @@ errorct:
 		End If
 		m = Archiveview1.ListBox1.Text
 		If VB.Left(Trim(m), 1) = ":" Then
-			clear_Click(abcd, efgh)
+			clear_Click(nosender, noargs)
 			Display.Text = m
 			fulldisplay = m
 			Exit Sub

@@ -10,7 +10,7 @@ Partial Public Class Calculator
 		If eror = 0
 			If scrll <> 0 Then
 				scrll = 7
-				mean_Click(abcd, efgh)
+				mean_Click(nosender, noargs)
 			End If
 			' In hex mode this button is the digit F, not the regression key.
 			If BASEset.Text = "hex"
@@ -218,14 +218,14 @@ Partial Public Class Calculator
 		End If
 		If Val(Decimalplaces.Text) = 2
 			If findpos2(Display.Text, "E") <> 0 Then
-				clear_Click(abcd, efgh)
+				clear_Click(nosender, noargs)
 			End If
 			If BASEset.Text <> "dec"
-				clear_Click(abcd, efgh)
+				clear_Click(nosender, noargs)
 				' Currency mode is decimal only. BASEset_Click adds 1 to this 6, and anything from
 				' 5 up wraps to 0, which is dec.
 				baseincrement = 6
-				BASEset_Click(abcd, efgh)
+				BASEset_Click(nosender, noargs)
 			End If
 			Label4.Text = "Currency"
 			Decimalplaces.BackColor = System.Drawing.Color.Thistle
@@ -243,12 +243,12 @@ Partial Public Class Calculator
 		End If
 		If Val(Decimalplaces.Text) = 2 Then
 			If findpos2(Display.Text, "E") <> 0 Then
-				clear_Click(abcd, efgh)
+				clear_Click(nosender, noargs)
 			End If
 			If BASEset.Text <> "dec"
-				clear_Click(abcd, efgh)
+				clear_Click(nosender, noargs)
 				baseincrement = 6
-				BASEset_Click(abcd, efgh)
+				BASEset_Click(nosender, noargs)
 			End If
 			Label4.Text = "Currency"
 			Decimalplaces.BackColor = System.Drawing.Color.Thistle
@@ -278,7 +278,7 @@ Partial Public Class Calculator
 		If entryblock1.Button2.Tag = 0 Then
 			fulldisplay = entryblock1.TextBox1.Text
 			If memory(memset) = "" Then
-				setmemory_Click(abcd, efgh)
+				setmemory_Click(nosender, noargs)
 			Else
 				liste(fulldisplay)
 			End If
@@ -337,7 +337,7 @@ getout:
 		' Case 0 restore it.
 		If Label4.Text = "Currency"
 			currencyrecord = 1
-			ChkCurrency_Click(abcd, efgh)
+			ChkCurrency_Click(nosender, noargs)
 		End If
 		' The cycle is dec(0) -> TIM(1) -> oct(2) -> bin(3) -> hex(4) -> dec.
 		baseincrement = baseincrement + 1
@@ -421,12 +421,12 @@ getout:
 							Display.Text = hmstime
 						Else
 							baseincrement = 0
-							If currencyrecord = 1 Then currencyrecord = 0 : Decimalplaces.Text = "1" : ChkCurrency_Click(abcd, efgh)
+							If currencyrecord = 1 Then currencyrecord = 0 : Decimalplaces.Text = "1" : ChkCurrency_Click(nosender, noargs)
 							Exit Sub
 						End If
 					Else
 						baseincrement = 0
-						If currencyrecord = 1 Then currencyrecord = 0 : Decimalplaces.Text = "1" : ChkCurrency_Click(abcd, efgh)
+						If currencyrecord = 1 Then currencyrecord = 0 : Decimalplaces.Text = "1" : ChkCurrency_Click(nosender, noargs)
 						Exit Sub
 					End If
 				End If
@@ -448,7 +448,7 @@ getout:
 					currencyrecord = 0
 					' Setting 1 and stepping up gives 2 places, which restores currency mode.
 					Decimalplaces.Text = "1"
-					ChkCurrency_Click(abcd, efgh)
+					ChkCurrency_Click(nosender, noargs)
 				End If
 		End Select
 		equal.Focus()

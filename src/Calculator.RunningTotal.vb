@@ -25,7 +25,7 @@ Partial Public Class Calculator
             If (findpos2(Display.Text, "\") <> 0) Then pACTIVE = 1 : pLOCK = 1
 
             If Label4.Text = "Currency" And (iACTIVE = 1 Or pACTIVE = 1) Then
-                ChkCurrency_Click(abcd, efgh)
+                ChkCurrency_Click(nosender, noargs)
             End If
 
             unlock3 = 0
@@ -644,7 +644,7 @@ Partial Public Class Calculator
                 If (firstnumber > 1.0E+300 Or firstnumberc > 1.0E+300) Then
                     goeror = 2
                     liste("Overflow. Exit")
-                    clear_Click(abcd, efgh)
+                    clear_Click(nosender, noargs)
                     Exit Sub
                 End If
             End If

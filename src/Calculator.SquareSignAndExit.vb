@@ -281,9 +281,9 @@ end1:
     End Sub
 
     Private Sub Exit_Renamed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Exit_Renamed.Click
-        Call clear_Click(abcd, efgh)
+        Call clear_Click(nosender, noargs)
         If TimeStampPostLabel.Checked = True Then
-            Call TimeStampPostLabel_Click(abcd, efgh)
+            Call TimeStampPostLabel_Click(nosender, noargs)
             TimeStampPostLabel.Checked = False
         End If
         ' End stops the process here, so nothing after this call in a caller runs.
@@ -293,8 +293,8 @@ end1:
 
     Private Sub Exit2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Exit2.Click
         ' Memory is saved before the exit sequence, because Exit_Renamed_Click ends the program.
-        SaveMemory_Click(abcd, efgh)
-        Exit_Renamed_Click(abcd, efgh)
+        SaveMemory_Click(nosender, noargs)
+        Exit_Renamed_Click(nosender, noargs)
         End
     End Sub
 

@@ -87,26 +87,26 @@ Partial Public Class Calculator
 		If loc <> 0 Then
 			baseincrement = 1
 			con = 1
-			Call BASEset_Click(abcd, efgh)
+			Call BASEset_Click(nosender, noargs)
 		End If
 		loc = stringsearch((strng), "bin")
 		If loc <> 0 Then
 			baseincrement = 2
 			con = 1
-			Call BASEset_Click(abcd, efgh)
+			Call BASEset_Click(nosender, noargs)
 		End If
 		loc = stringsearch((strng), "hex")
 		If loc <> 0 Then
 			baseincrement = 3
 			con = 1
-			Call BASEset_Click(abcd, efgh)
+			Call BASEset_Click(nosender, noargs)
 		End If
 		loc = stringsearch((strng), ":")
 		If loc <> 0 Then
 			If VB.Left(strng, 1) = ":" Or VB.Left(strng, 1) = "!" Then
 				baseincrement = 5
 				con = 1
-				Call BASEset_Click(abcd, efgh)
+				Call BASEset_Click(nosender, noargs)
 			Else
 				' First/Second lines contain a colon but must not switch to time mode, so they
 				' leave the base untouched.
@@ -115,7 +115,7 @@ Partial Public Class Calculator
 				End If
 				baseincrement = 0
 				con = 1
-				Call BASEset_Click(abcd, efgh)
+				Call BASEset_Click(nosender, noargs)
 			End If
 		Else
 			' Within this branch loc is always 0, so only the con = 0 test below can act; a line
@@ -123,11 +123,11 @@ Partial Public Class Calculator
 			If loc > 1 Then
 				baseincrement = 4
 				con = 1
-				Call BASEset_Click(abcd, efgh)
+				Call BASEset_Click(nosender, noargs)
 			End If
 			If con = 0 Then
 				baseincrement = 5
-				Call BASEset_Click(abcd, efgh)
+				Call BASEset_Click(nosender, noargs)
 			Else
 				Exit Sub
 			End If
@@ -207,7 +207,7 @@ Partial Public Class Calculator
 			PTT = replacechar(PTT, " ", "")
 			If IsNumeric(VB.Left(PTT, findpos2((PTT), "i") - 1)) Then
 				Call inputsupport() : Display.Text = Trim(PTT)
-				If Label4.Text = "Currency" Then Call ChkCurrency_Click(abcd, efgh)
+				If Label4.Text = "Currency" Then Call ChkCurrency_Click(nosender, noargs)
 			End If
 			' Complex and polar flags exclude each other; setting one pair clears the other.
 			iACTIVE = 1
@@ -217,7 +217,7 @@ Partial Public Class Calculator
 		Else
 			q = findpos2((PTT), "°")
 			If q <> 0 Then
-				If Label4.Text = "Currency" Then Call ChkCurrency_Click(abcd, efgh)
+				If Label4.Text = "Currency" Then Call ChkCurrency_Click(nosender, noargs)
 				PTT = VB.Left(PTT, q - 1)
 				Call inputsupport() : Display.Text = Trim(PTT)
 				pACTIVE = 1
@@ -251,7 +251,7 @@ Partial Public Class Calculator
 			fulldisplay = PTitem
 			Exit Sub
 		ElseIf VB.Left(Trim(PTitem), 1) = ":" Or VB.Left(Trim(PTitem), 1) = "!" Then
-			Call clear_Click(abcd, efgh)
+			Call clear_Click(nosender, noargs)
 			Display.Text = PTitem
 			fulldisplay = PTitem
 			Exit Sub
@@ -356,24 +356,24 @@ Partial Public Class Calculator
 				Select Case basesettext
 					Case "oct"
 						baseincrement = 1
-						Call BASEset_Click(abcd, efgh) 'if octadecimal call the convert4 oct module to change the answer to in to octo
+						Call BASEset_Click(nosender, noargs) 'if octadecimal call the convert4 oct module to change the answer to in to octo
 						Display.Text = decoct(Int(PTitem), 8)
 					Case "bin"
 						baseincrement = 2
-						Call BASEset_Click(abcd, efgh) 'if binary call the convert4 bin module
+						Call BASEset_Click(nosender, noargs) 'if binary call the convert4 bin module
 						Display.Text = decoct(Int(PTitem), 2)
 					Case "hex"
 						baseincrement = 3
-						Call BASEset_Click(abcd, efgh) 'if hex call the convert4 hex module
+						Call BASEset_Click(nosender, noargs) 'if hex call the convert4 hex module
 						Display.Text = dechex(Int(PTitem), 16)
 					Case "TIM"
 						baseincrement = 0
-						Call BASEset_Click(abcd, efgh)
+						Call BASEset_Click(nosender, noargs)
 						Call uncombtime(Int(PTitem))
 						Display.Text = hmstime
 					Case "dec"
 						baseincrement = 4
-						Call BASEset_Click(abcd, efgh)
+						Call BASEset_Click(nosender, noargs)
 						Display.Text = PTitem
 						If IsNumeric(Display.Text) = True And iACTIVE = 0 And pACTIVE = 0 Then
 							Call expbox()

@@ -9,25 +9,25 @@ Partial Public Class Calculator
 		Dim d As Object
 		d = character
 		If d = "0" Then
-			bttn0_Click((abcd), efgh)
+			bttn0_Click(nosender, noargs)
 		ElseIf d = "1" Then 
-			bttn1_Click((abcd), efgh)
+			bttn1_Click(nosender, noargs)
 		ElseIf d = "2" Then 
-			bttn2_Click((abcd), efgh)
+			bttn2_Click(nosender, noargs)
 		ElseIf d = "3" Then 
-			bttn3_Click((abcd), efgh)
+			bttn3_Click(nosender, noargs)
 		ElseIf d = "4" Then 
-			bttn4_Click((abcd), efgh)
+			bttn4_Click(nosender, noargs)
 		ElseIf d = "5" Then 
-			bttn5_Click((abcd), efgh)
+			bttn5_Click(nosender, noargs)
 		ElseIf d = "6" Then 
-			bttn6_Click((abcd), efgh)
+			bttn6_Click(nosender, noargs)
 		ElseIf d = "7" Then 
-			bttn7_Click((abcd), efgh)
+			bttn7_Click(nosender, noargs)
 		ElseIf d = "8" Then 
-			bttn8_Click((abcd), efgh)
+			bttn8_Click(nosender, noargs)
 		ElseIf d = "9" Then 
-			bttn9_Click((abcd), efgh)
+			bttn9_Click(nosender, noargs)
 		End If
 	End Sub
 	Private Sub UserFunction_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -41,7 +41,7 @@ Partial Public Class Calculator
 			grabequation()
 			If ainttog = "usercurve" Then
 			ElseIf Trim(memory(memset)) = "" Then 
-				setmemory_Click((abcd), efgh)
+				setmemory_Click(nosender, noargs)
 				If y <> equationstring Then
 					liste(equationstring)
 				End If
@@ -128,7 +128,7 @@ Partial Public Class Calculator
 		' remembermemory = 0 selects slot 9.
 		memset = remembermemory - 1
 		If memset = -1 Then memset = 9
-		selectMem_Click((abcd), efgh)
+		selectMem_Click(nosender, noargs)
 		' In usercurve mode the result goes to yfromfunction and nothing is printed.
 		If ainttog = "usercurve" Then
 			If IsNumeric(Display.Text) Then
@@ -259,15 +259,15 @@ Partial Public Class Calculator
 					inputsupport()
 					Display.Text = y1y1
 				Else
-					pickmem_Click((abcd), efgh)
-					readmemory_Click((abcd), efgh)
+					pickmem_Click(nosender, noargs)
+					readmemory_Click(nosender, noargs)
 				End If
 			ElseIf Strings.Right(x7, 1) = "i" Or Strings.Right(Trim(x7), 1) = "\" Then 
 				imagination = stripwords(position)
 				Display.Text = x7 & imagination
 			Else
-				pickmem_Click((abcd), efgh)
-				readmemory_Click((abcd), efgh)
+				pickmem_Click(nosender, noargs)
+				readmemory_Click(nosender, noargs)
 			End If
 
 			' A zero or non-numeric result becomes "0.0", and the slot is recorded as read.
@@ -285,19 +285,19 @@ Partial Public Class Calculator
 
 		If ptx = "e" Then
 			constants_Renamed.Text = character
-			constants_Renamed_Click((abcd), efgh)
+			constants_Renamed_Click(nosender, noargs)
 
 		ElseIf ptx = "pi" Then 
 			constants_Renamed.Text = character
-			constants_Renamed_Click((abcd), efgh)
+			constants_Renamed_Click(nosender, noargs)
 
 		ElseIf ptx = "!" Then 
 			Conversion_Renamed.Text = "n!"
-			Conversion_Renamed_Click((abcd), efgh)
+			Conversion_Renamed_Click(nosender, noargs)
 
 		ElseIf ptx = "rn" Then 
 			constants_Renamed.Text = "rand"
-			constants_Renamed_Click((abcd), efgh)
+			constants_Renamed_Click(nosender, noargs)
 
 		ElseIf ptx = "x" Then 
 			inputsupport()
@@ -309,149 +309,149 @@ Partial Public Class Calculator
 
 		ElseIf ptx = "cos-1," Then 
 			trigfunction.Text = "cos-1"
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "sin-1," Then 
 			trigfunction.Text = "sin-1"
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "tan-1," Then 
 			trigfunction.Text = "tan-1"
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "cosh" Then 
 			trigfunction.Text = character
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "sinh" Then 
 			trigfunction.Text = character
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "tanh" Then 
 			trigfunction.Text = character
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "csc" Then 
 			trigfunction.Text = character
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "cot" Then 
 			trigfunction.Text = character
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "sec" Then 
 			trigfunction.Text = character
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "sin" Then 
 			trigfunction.Text = character
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "cos" Then 
 			trigfunction.Text = character
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "tan" Then 
 			trigfunction.Text = character
-			trigfunction_Click((abcd), efgh)
+			trigfunction_Click(nosender, noargs)
 
 		ElseIf ptx = "log" Then 
 			Conversion_Renamed.Text = "log"
-			Conversion_Renamed_Click((abcd), efgh)
+			Conversion_Renamed_Click(nosender, noargs)
 
 		ElseIf ptx = "ln" Then 
 			Conversion_Renamed.Text = "ln"
-			Conversion_Renamed_Click((abcd), efgh)
+			Conversion_Renamed_Click(nosender, noargs)
 
 		ElseIf ptx = "i" Then 
-			Bttni_Click((abcd), efgh)
+			Bttni_Click(nosender, noargs)
 		ElseIf ptx = "\" Then 
-			BttnP_Click((abcd), efgh)
+			BttnP_Click(nosender, noargs)
 		ElseIf ptx = "0" Then 
-			bttn0_Click((abcd), efgh)
+			bttn0_Click(nosender, noargs)
 		ElseIf ptx = "1" Then 
-			bttn1_Click((abcd), efgh)
+			bttn1_Click(nosender, noargs)
 		ElseIf ptx = "2" Then 
-			bttn2_Click((abcd), efgh)
+			bttn2_Click(nosender, noargs)
 		ElseIf ptx = "3" Then 
-			bttn3_Click((abcd), efgh)
+			bttn3_Click(nosender, noargs)
 		ElseIf ptx = "4" Then 
-			bttn4_Click((abcd), efgh)
+			bttn4_Click(nosender, noargs)
 		ElseIf ptx = "5" Then 
-			bttn5_Click((abcd), efgh)
+			bttn5_Click(nosender, noargs)
 		ElseIf ptx = "6" Then 
-			bttn6_Click((abcd), efgh)
+			bttn6_Click(nosender, noargs)
 		ElseIf ptx = "7" Then 
-			bttn7_Click((abcd), efgh)
+			bttn7_Click(nosender, noargs)
 		ElseIf ptx = "8" Then 
-			bttn8_Click((abcd), efgh)
+			bttn8_Click(nosender, noargs)
 		ElseIf ptx = "9" Then 
-			bttn9_Click((abcd), efgh)
+			bttn9_Click(nosender, noargs)
 		ElseIf ptx = "." Then 
-			decimal_Renamed_Click((abcd), efgh)
+			decimal_Renamed_Click(nosender, noargs)
 		ElseIf ptx = "-+" Then 
-			plusminus_Click((abcd), efgh)
+			plusminus_Click(nosender, noargs)
 		ElseIf ptx = "+" Then 
 			' A pending jump is applied before the operator key and cleared after it.
 			processjump(jump)
-			plus_Click((abcd), efgh)
+			plus_Click(nosender, noargs)
 			clearjumps()
 
 		ElseIf ptx = "-" Then 
 			processjump(jump)
-			minus_Click((abcd), efgh)
+			minus_Click(nosender, noargs)
 			clearjumps()
 
 		ElseIf ptx = "*" Then 
 			processjump(jump)
-			times_Click((abcd), efgh)
+			times_Click(nosender, noargs)
 			clearjumps()
 
 		ElseIf ptx = "/" Then 
 			processjump(jump)
-			divide_Click((abcd), efgh)
+			divide_Click(nosender, noargs)
 			clearjumps()
 
 		ElseIf ptx = "=" Then 
 			processjump(jump)
-			equal_Click((abcd), efgh)
+			equal_Click(nosender, noargs)
 			clearjumps()
 
 		ElseIf ptx = "^" Then 
 			processjump(jump)
-			ythpower_Click((abcd), efgh)
+			ythpower_Click(nosender, noargs)
 			clearjumps()
 
 		ElseIf ptx = "(" Or ptx = "[" Then 
-			OP_Click((abcd), efgh)
+			OP_Click(nosender, noargs)
 		ElseIf ptx = "{" Then
-			OP_Click((abcd), efgh)
+			OP_Click(nosender, noargs)
 		ElseIf ptx = ")" Or ptx = "]" Then 
 			' The pending jump is applied both before and after the bracket closes. It is cleared
 			' only after the second call.
 			processjump(jump)
-			CP_Click((abcd), efgh)
+			CP_Click(nosender, noargs)
 			processjump(jump)
 			clearjumps()
 		ElseIf ptx = "}" Then
 			processjump(jump)
-			CP_Click((abcd), efgh)
+			CP_Click(nosender, noargs)
 			processjump(jump)
 			clearjumps()
 		ElseIf ptx = "d" Then 
-			X2function_Click((abcd), efgh)
+			X2function_Click(nosender, noargs)
 		ElseIf ptx = "v" Then 
-			inverse_Click((abcd), efgh)
+			inverse_Click(nosender, noargs)
 		ElseIf ptx = "q" Then 
-			squareroot_Click((abcd), efgh)
+			squareroot_Click(nosender, noargs)
 		ElseIf ptx = "%" Then 
-			percent_Click((abcd), efgh)
+			percent_Click(nosender, noargs)
 		ElseIf ptx = "E" Then 
-			exponent_Click((abcd), efgh)
+			exponent_Click(nosender, noargs)
 		ElseIf ptx = "E-" Then 
 			' "E-" is entered as the exponent key followed by the negative-exponent key.
-			exponent_Click((abcd), efgh)
-			negexp_Click((abcd), efgh)
+			exponent_Click(nosender, noargs)
+			negexp_Click(nosender, noargs)
 		End If
 	End Sub
 	Sub clearjumps()
@@ -465,7 +465,7 @@ Partial Public Class Calculator
 	''' again. For example, with stump "5" the tape shows "cs  -5".
 	''' </summary>
 	Sub processjump(ByVal jump As Object)
-		If jump2a <> "" Then plusminus_Click((abcd), efgh)
+		If jump2a <> "" Then plusminus_Click(nosender, noargs)
 		If jump <> "" Then
 			engine(jump)
 		End If
@@ -474,7 +474,7 @@ Partial Public Class Calculator
 				processnumber(Display.Text)
 				liste("cs  " & Str(-1 * Val(stump)))
 			End If
-			plusminus_Click((abcd), efgh)
+			plusminus_Click(nosender, noargs)
 		End If
 	End Sub
 End Class

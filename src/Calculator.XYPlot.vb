@@ -149,7 +149,7 @@ Partial Public Class Calculator
             ' handler sets skipload back to 0 when it finishes.
             skipload = 1
             PTgraphics.Clear(Color.White)
-            DisplayData_Click(abcd, efgh)
+            DisplayData_Click(nosender, noargs)
         End If
     End Sub
     Private Sub DisplayData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisplayData.Click

@@ -592,7 +592,7 @@ Partial Public Class Calculator
     Dim RR As Double
     Dim area As Single
     Dim area2 As Single
-    Dim abcd As Integer
+    Dim nosender As Integer
     Dim jfact As Double
     Dim stuump As Double
     Dim displaytext2 As String

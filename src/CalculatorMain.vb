@@ -10,58 +10,58 @@ Partial Public Class Calculator
 
     ''' <summary>
     ''' trigfunctionhold is set before the shared handler runs, so both the label and the field hold
-    ''' the chosen function. The call passes the fields abcd and efgh, not this event's sender and
+    ''' the chosen function. The call passes the fields nosender and noargs, not this event's sender and
     ''' e.
     ''' </summary>
     Private Sub TANone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TANone.Click
         trigfunction.Text = "tan-1"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub SINH_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SINH.Click
         trigfunction.Text = "sinh"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub COSH_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles COSH.Click
         trigfunction.Text = "cosh"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub TANH_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TANH.Click
         trigfunction.Text = "tanh"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub SINHone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SINHone.Click
         trigfunction.Text = "snh-1"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub COSHone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles COSHone.Click
         trigfunction.Text = "csh-1"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub TANHone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TANHone.Click
         trigfunction.Text = "tnh-1"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub SEC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SEC.Click
         trigfunction.Text = "sec"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub CSC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CSC.Click
         trigfunction.Text = "csc"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
     Private Sub COT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles COT.Click
         trigfunction.Text = "cot"
         trigfunctionhold = trigfunction.Text
-        trigfunction_Click(abcd, efgh)
+        trigfunction_Click(nosender, noargs)
     End Sub
 
     ''' <summary>
