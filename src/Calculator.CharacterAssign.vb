@@ -2,43 +2,43 @@ Partial Public Class Calculator
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Returns the token at position xxxxxx, or "" when the symbol is a sign or function name.
+    ''' Returns the token at position readindex, or "" when the symbol is a sign or function name.
     ''' Those are recorded in jump, jump2 or jump2a instead. The index of the last character
-    ''' consumed is left in zzzzzz, so multi-letter tokens move it past their final letter.
+    ''' consumed is left in lastconsumed, so multi-letter tokens move it past their final letter.
     ''' </summary>
-    Function characterassign(ByVal equationstring, ByVal xxxxxx)
-        Dim character As String = Mid(equationstring, xxxxxx, 1)
-        Dim subtract1, xxcharacterarea6, xxcharacterarea4, xxcharacterarea3 As String
+    Function characterassign(ByVal equationstring, ByVal readindex)
+        Dim character As String = Mid(equationstring, readindex, 1)
+        Dim previouscharacter, characters6, characters4, characters3 As String
         Select Case character
             Case "m"
                 ' A memory slot is "m" followed by a digit. The digit stays in position, and the
                 ' read index steps onto it, so "m3" consumes both characters.
-                position = Mid(equationstring, xxxxxx + 1, 1)
+                position = Mid(equationstring, readindex + 1, 1)
                 If IsNumeric(position) = True Then
                     character = "m"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
             Case "p"
                 ' All four casings are listed because the comparison is case-sensitive.
-                If Mid(equationstring, xxxxxx, 2) = "pi" Or Mid(equationstring, xxxxxx, 2) = "PI" Or Mid(equationstring, xxxxxx, 2) = "Pi" Or Mid(equationstring, xxxxxx, 2) = "pI" Then
+                If Mid(equationstring, readindex, 2) = "pi" Or Mid(equationstring, readindex, 2) = "PI" Or Mid(equationstring, readindex, 2) = "Pi" Or Mid(equationstring, readindex, 2) = "pI" Then
                     character = "pi"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
             Case "r"
-                If Mid(equationstring, xxxxxx, 2) = "rn" Or Mid(equationstring, xxxxxx, 2) = "RN" Or Mid(equationstring, xxxxxx, 2) = "Rn" Or Mid(equationstring, xxxxxx, 2) = "rN" Then
+                If Mid(equationstring, readindex, 2) = "rn" Or Mid(equationstring, readindex, 2) = "RN" Or Mid(equationstring, readindex, 2) = "Rn" Or Mid(equationstring, readindex, 2) = "rN" Then
                     character = "rn"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
             Case "l"
                 ' Any "l" not starting "log" is taken as "ln". For "ln5" at index 1, the index
                 ' ends at 2, on the "n".
-                If Mid(equationstring, xxxxxx, 3) = "log" Then
+                If Mid(equationstring, readindex, 3) = "log" Then
                     character = ""
-                    xxxxxx = xxxxxx + 2
+                    readindex = readindex + 2
                     jump = "log"
                 Else
                     character = ""
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                     jump = "ln"
                 End If
             Case "-"
@@ -46,8 +46,8 @@ Partial Public Class Calculator
                 ' or ")-2". Otherwise it is a sign, as in "(-2". The sign goes to jump2 when no
                 ' function is pending, or to jump2a when one is, so it can apply to that
                 ' function's argument.
-                subtract1 = Mid(equationstring, xxxxxx - 1, 1)
-                Select Case subtract1
+                previouscharacter = Mid(equationstring, readindex - 1, 1)
+                Select Case previouscharacter
                     Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "d", "q", "v"
                         character = "-"
                     Case ".", ")", "]", "}", "x", "X", "y", "Y", "e", "i", "!", "%"
@@ -62,8 +62,8 @@ Partial Public Class Calculator
                         End Select
                 End Select
             Case "+"
-                subtract1 = Mid(equationstring, xxxxxx - 1, 1)
-                Select Case subtract1
+                previouscharacter = Mid(equationstring, readindex - 1, 1)
+                Select Case previouscharacter
                     Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "d", "q", "v"
                         character = "+"
                     Case ".", ")", "]", "}", "x", "X", "y", "Y", "e", "i", "!", "%"
@@ -74,8 +74,8 @@ Partial Public Class Calculator
                         jump2 = ""
                 End Select
             Case "*"
-                subtract1 = Mid(equationstring, xxxxxx - 1, 1)
-                Select Case subtract1
+                previouscharacter = Mid(equationstring, readindex - 1, 1)
+                Select Case previouscharacter
                     Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "d", "q", "v"
                         character = "*"
                     Case ".", ")", "]", "}", "x", "X", "y", "Y", "e", "i", "!", "%"
@@ -85,8 +85,8 @@ Partial Public Class Calculator
                         jump2 = ""
                 End Select
             Case "/"
-                subtract1 = Mid(equationstring, xxxxxx - 1, 1)
-                Select Case subtract1
+                previouscharacter = Mid(equationstring, readindex - 1, 1)
+                Select Case previouscharacter
                     Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "d", "q", "v"
                         character = "/"
                     Case ".", ")", "]", "}", "x", "X", "y", "Y", "e", "i", "!", "%"
@@ -96,8 +96,8 @@ Partial Public Class Calculator
                         jump2 = ""
                 End Select
             Case "^"
-                subtract1 = Mid(equationstring, xxxxxx - 1, 1)
-                Select Case subtract1
+                previouscharacter = Mid(equationstring, readindex - 1, 1)
+                Select Case previouscharacter
                     Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "d", "q", "v"
                         character = "^"
                     Case ".", ")", "]", "}", "x", "X", "y", "Y", "e", "i", "!", "%"
@@ -109,38 +109,38 @@ Partial Public Class Calculator
             Case "E"
                 ' "E-" is read as one exponent token, so its minus is never taken as an operator
                 ' or a sign.
-                If Mid(equationstring, xxxxxx, 2) = "E-" Then
+                If Mid(equationstring, readindex, 2) = "E-" Then
                     character = "E-"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
             Case "s"
                 ' The longest names are tested first because "sin-1,", "sinh" and "sin" share a
                 ' prefix. For "sinh" at index 3, the index becomes 6, on the "h".
-                xxcharacterarea6 = Mid(equationstring, xxxxxx, 6)
-                If xxcharacterarea6 = "sin-1," Then
+                characters6 = Mid(equationstring, readindex, 6)
+                If characters6 = "sin-1," Then
                     character = ""
-                    xxxxxx = xxxxxx + 5
+                    readindex = readindex + 5
                     jump = "sin-1,"
                 End If
-                xxcharacterarea4 = Mid(equationstring, xxxxxx, 4)
-                If xxcharacterarea4 = "sinh" Then
+                characters4 = Mid(equationstring, readindex, 4)
+                If characters4 = "sinh" Then
                     character = ""
-                    xxxxxx = xxxxxx + 3
+                    readindex = readindex + 3
                     jump = "sinh"
                 End If
-                xxcharacterarea3 = Mid(equationstring, xxxxxx, 3)
-                If xxcharacterarea3 = "sin" Then
+                characters3 = Mid(equationstring, readindex, 3)
+                If characters3 = "sin" Then
                     ' The jump = "" guard stops "sin" from matching again once a longer name has
                     ' already been taken.
                     If jump = "" Then
                         character = ""
-                        xxxxxx = xxxxxx + 2
+                        readindex = readindex + 2
                         jump = "sin"
                     End If
                 Else
-                    If xxcharacterarea3 = "sec" Then
+                    If characters3 = "sec" Then
                         character = ""
-                        xxxxxx = xxxxxx + 2
+                        readindex = readindex + 2
                         jump = "sec"
                     End If
                 End If
@@ -150,62 +150,62 @@ Partial Public Class Calculator
                     jump2 = "-+"
                 End If
             Case "c"
-                xxcharacterarea6 = Mid(equationstring, xxxxxx, 6)
-                If xxcharacterarea6 = "cos-1," Then
+                characters6 = Mid(equationstring, readindex, 6)
+                If characters6 = "cos-1," Then
                     character = ""
-                    xxxxxx = xxxxxx + 5
+                    readindex = readindex + 5
                     jump = "cos-1,"
                 End If
-                xxcharacterarea4 = Mid(equationstring, xxxxxx, 4)
-                If xxcharacterarea4 = "cosh" Then
+                characters4 = Mid(equationstring, readindex, 4)
+                If characters4 = "cosh" Then
                     character = ""
-                    xxxxxx = xxxxxx + 3
+                    readindex = readindex + 3
                     jump = "cosh"
                 End If
-                xxcharacterarea3 = Mid(equationstring, xxxxxx, 3)
-                If xxcharacterarea3 = "cos" Then
+                characters3 = Mid(equationstring, readindex, 3)
+                If characters3 = "cos" Then
                     If jump = "" Then
                         character = ""
-                        xxxxxx = xxxxxx + 2
+                        readindex = readindex + 2
                         jump = "cos"
                     End If
                 Else
-                    If xxcharacterarea3 = "csc" Then
+                    If characters3 = "csc" Then
                         character = ""
-                        xxxxxx = xxxxxx + 2
+                        readindex = readindex + 2
                         jump = "csc"
                     Else
-                        If xxcharacterarea3 = "cot" Then
+                        If characters3 = "cot" Then
                             character = ""
-                            xxxxxx = xxxxxx + 2
+                            readindex = readindex + 2
                             jump = "cot"
                         End If
                     End If
                 End If
             Case "t"
-                xxcharacterarea6 = Mid(equationstring, xxxxxx, 6)
-                If xxcharacterarea6 = "tan-1," Then
+                characters6 = Mid(equationstring, readindex, 6)
+                If characters6 = "tan-1," Then
                     character = ""
-                    xxxxxx = xxxxxx + 5
+                    readindex = readindex + 5
                     jump = "tan-1,"
                 End If
-                xxcharacterarea4 = Mid(equationstring, xxxxxx, 4)
-                If xxcharacterarea4 = "tanh" Then
+                characters4 = Mid(equationstring, readindex, 4)
+                If characters4 = "tanh" Then
                     character = ""
-                    xxxxxx = xxxxxx + 3
+                    readindex = readindex + 3
                     jump = "tanh"
                 End If
-                xxcharacterarea3 = Mid(equationstring, xxxxxx, 3)
-                If xxcharacterarea3 = "tan" Then
+                characters3 = Mid(equationstring, readindex, 3)
+                If characters3 = "tan" Then
                     If jump = "" Then
                         character = ""
-                        xxxxxx = xxxxxx + 2
+                        readindex = readindex + 2
                         jump = "tan"
                     End If
                 End If
         End Select
-        ' The caller reads the new index from zzzzzz, because xxxxxx is passed by value.
-        zzzzzz = xxxxxx
+        ' The caller reads the new index from lastconsumed, because readindex is passed by value.
+        lastconsumed = readindex
         Return character
     End Function
 

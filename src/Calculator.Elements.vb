@@ -6,22 +6,22 @@ Partial Public Class Calculator
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Reads the element symbol that starts at 1-based position xxxxxx of formulastring and returns
-    ''' its atomic weight. It also sets Symbol and stores the advanced position in zzzzzz. Both
+    ''' Reads the element symbol that starts at 1-based position readindex of formulastring and returns
+    ''' its atomic weight. It also sets Symbol and stores the advanced position in lastconsumed. Both
     ''' parameters are untyped, so they arrive as Object and are converted with CStr and CInt where
     ''' used.
     ''' </summary>
-    Function elementassign(ByVal formulastring, ByVal xxxxxx)
+    Function elementassign(ByVal formulastring, ByVal readindex)
 
         Dim element As String
         Dim weight As Double
-        ' This zero is the return value whenever the character at xxxxxx is not one of the capital
+        ' This zero is the return value whenever the character at readindex is not one of the capital
         ' letters listed below, such as a digit, a bracket or a lowercase letter.
         weight = 0
 
-        ' Mid counts from 1, so xxxxxx must be at least 1. When xxxxxx is past the end of the
+        ' Mid counts from 1, so readindex must be at least 1. When readindex is past the end of the
         ' string, Mid returns an empty string, which matches no Case.
-        element = Mid(CStr(formulastring), CInt(xxxxxx), 1)
+        element = Mid(CStr(formulastring), CInt(readindex), 1)
 
         Dim symbolV As String
         Dim symbolU As String
@@ -50,9 +50,9 @@ Partial Public Class Calculator
         Select Case element
 
             Case "A"
-                ' Each look-ahead reads one character past xxxxxx. At the end of the string this
+                ' Each look-ahead reads one character past readindex. At the end of the string this
                 ' gives an empty string, which matches no branch.
-                symbolao = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolao = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolao = "c" Then
                     weight = 227.0278  'Ac
                     Symbol = "Ac"
@@ -81,41 +81,41 @@ Partial Public Class Calculator
                 ' No element symbol is the single letter A, so every accepted A symbol is two
                 ' characters long. The one-step advance is therefore shared after the If instead
                 ' of repeated in each branch.
-                xxxxxx = xxxxxx + 1
+                readindex = readindex + 1
 
             Case "B"
                 ' B is an element in its own right, so its weight and symbol are set first. A
                 ' matching second letter then overwrites them. The position moves only in those
-                ' branches, so a lone "B" leaves xxxxxx unchanged.
+                ' branches, so a lone "B" leaves readindex unchanged.
                 weight = 10.8117  'B
                 Symbol = "B"
                 ' When B is the last character, Mid returns an empty string. No branch matches and
                 ' the single-letter B result stands.
-                symbolan = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolan = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolan = "a" Then
                     weight = 137.3277  'Ba
                     Symbol = "Ba"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolan = "k" Then
                     weight = 247.075  'Bk
                     Symbol = "Bk"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolan = "e" Then
                     weight = 9.0121823  'Be
                     Symbol = "Be"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolan = "i" Then
                     weight = 208.980401  'Bi
                     Symbol = "Bi"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolan = "h" Then
                     weight = 272.138  'Bh
                     Symbol = "Bh"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolan = "r" Then
                     weight = 79.9041  'Br
                     Symbol = "Br"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "C"
@@ -124,67 +124,67 @@ Partial Public Class Calculator
                 ' "Ca", and the position becomes 2.
                 weight = 12.01078  'C
                 Symbol = "C"
-                symbolam = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolam = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolam = "d" Then
                     weight = 112.4118  'Cd
                     Symbol = "Cd"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolam = "a" Then
                     weight = 40.0784  'Ca
                     Symbol = "Ca"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolam = "f" Then
                     weight = 251.0796  'Cf
                     Symbol = "Cf"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolam = "e" Then
                     weight = 140.1161  'Ce
                     Symbol = "Ce"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolam = "s" Then
                     weight = 132.90545192  'Cs
                     Symbol = "Cs"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolam = "l" Then
                     weight = 35.4532  'Cl
                     Symbol = "Cl"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolam = "m" Then
                     weight = 247.0704  'Cm
                     Symbol = "Cm"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolam = "r" Then
                     weight = 51.99616  'Cr
                     Symbol = "Cr"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolam = "o" Then
                     weight = 58.9331955  'Co
                     Symbol = "Co"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolam = "u" Then
                     weight = 63.5463  'Cu
                     Symbol = "Cu"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "D"
-                symbolal = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolal = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolal = "b" Then
                     weight = 268.1255  'Db
                     Symbol = "Db"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolal = "y" Then
                     weight = 162.5001  'Dy
                     Symbol = "Dy"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolal = "s" Then
                     weight = 281.162  'Ds
                     Symbol = "Ds"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "E"
-                symbolak = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolak = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolak = "s" Then
                     weight = 252.083  'Es
                     Symbol = "Es"
@@ -196,28 +196,28 @@ Partial Public Class Calculator
                     Symbol = "Eu"
                 End If
                 ' Like A, E is not an element by itself, so the advance comes after the If.
-                xxxxxx = xxxxxx + 1
+                readindex = readindex + 1
 
             Case "F"
                 weight = 18.99840325  'F
                 Symbol = "F"
-                symbolaj = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolaj = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolaj = "m" Then
                     weight = 257.0951  'Fm
                     Symbol = "Fm"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolaj = "r" Then
                     weight = 223.0197  'Fr
                     Symbol = "Fr"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolaj = "e" Then
                     weight = 55.8452  'Fe
                     Symbol = "Fe"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "G"
-                symbolai = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolai = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolai = "d" Then
                     weight = 157.253  'Gd
                     Symbol = "Gd"
@@ -228,65 +228,65 @@ Partial Public Class Calculator
                     weight = 72.641  'Ge
                     Symbol = "Ge"
                 End If
-                xxxxxx = xxxxxx + 1
+                readindex = readindex + 1
 
             Case "H"
                 weight = 1.007947  'H
                 Symbol = "H"
-                symbolah = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolah = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolah = "f" Then
                     weight = 178.492  'Hf
                     Symbol = "Hf"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolah = "a" Then
                     ' Ha is accepted here with a whole-number weight of 262.
                     weight = 262  'Ha
                     Symbol = "Ha"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolah = "e" Then
                     weight = 4.0026022  'He
                     Symbol = "He"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolah = "o" Then
                     weight = 164.930322  'Ho
                     Symbol = "Ho"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolah = "g" Then
                     weight = 200.592  'Hg
                     Symbol = "Hg"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolah = "s" Then
                     weight = 277.15  'Hs
                     Symbol = "Hs"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "I"
                 weight = 126.904473  'I
                 Symbol = "I"
-                symbolag = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolag = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolag = "n" Then
                     weight = 114.8183  'In
                     Symbol = "In"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolag = "r" Then
                     weight = 192.2173  'Ir
                     Symbol = "Ir"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "K"
                 weight = 39.09831  'K
                 Symbol = "K"
-                symbolaf = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolaf = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolaf = "r" Then
                     weight = 83.7982  'Kr
                     Symbol = "Kr"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "L"
-                symbolae = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolae = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolae = "a" Then
                     weight = 138.905477  'La
                     Symbol = "La"
@@ -305,10 +305,10 @@ Partial Public Class Calculator
                     weight = 262.1096  'Lw
                     Symbol = "Lw"
                 End If
-                xxxxxx = xxxxxx + 1
+                readindex = readindex + 1
 
             Case "M"
-                symbolad = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolad = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolad = "g" Then
                     weight = 24.30506  'Mg
                     Symbol = "Mg"
@@ -325,94 +325,94 @@ Partial Public Class Calculator
                     weight = 276.1512  'Mt
                     Symbol = "Mt"
                 End If
-                xxxxxx = xxxxxx + 1
+                readindex = readindex + 1
 
             Case "N"
                 ' Same pattern as B and C. For "NaCl" at position 1, the "a" selects sodium,
                 ' 22.989769282, and the position moves to 2.
                 weight = 14.00672  'N
                 Symbol = "N"
-                symbolac = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolac = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolac = "d" Then
                     weight = 144.2423  'Nd
                     Symbol = "Nd"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolac = "e" Then
                     weight = 20.17976  'Ne
                     Symbol = "Ne"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolac = "p" Then
                     weight = 237.0592  'Np
                     Symbol = "Np"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolac = "i" Then
                     weight = 58.69344  'Ni
                     Symbol = "Ni"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolac = "b" Then
                     weight = 92.906382  'Nb
                     Symbol = "Nb"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolac = "o" Then
                     weight = 259.101  'No
                     Symbol = "No"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolac = "a" Then
                     weight = 22.989769282  'Na
                     Symbol = "Na"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "O"
                 weight = 15.99943  'O
                 Symbol = "O"
-                symbolab = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolab = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolab = "s" Then
                     weight = 190.233  'Os
                     Symbol = "Os"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "P"
                 weight = 30.9737622  'P
                 Symbol = "P"
-                symbolW = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolW = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolW = "b" Then
                     weight = 207.21  'Pb
                     Symbol = "Pb"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolW = "t" Then
                     weight = 195.0849  'Pt
                     Symbol = "Pt"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolW = "u" Then
                     weight = 244.0642  'Pu
                     Symbol = "Pu"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolW = "o" Then
                     weight = 208.9824  'Po
                     Symbol = "Po"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolW = "r" Then
                     weight = 140.907652  'Pr
                     Symbol = "Pr"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolW = "m" Then
                     weight = 144.9127  'Pm
                     Symbol = "Pm"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolW = "a" Then
                     weight = 231.035882  'Pa
                     Symbol = "Pa"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolW = "d" Then
                     weight = 106.421  'Pd
                     Symbol = "Pd"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "R"
-                symbolS = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolS = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolS = "a" Then
                     weight = 226.0254  'Ra
                     Symbol = "Ra"
@@ -438,48 +438,48 @@ Partial Public Class Calculator
                     weight = 280.1645  'Rg
                     Symbol = "Rg"
                 End If
-                xxxxxx = xxxxxx + 1
+                readindex = readindex + 1
 
             Case "S"
                 weight = 32.0655  'S
                 Symbol = "S"
-                symbolT = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolT = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolT = "e" Then
                     weight = 78.963  'Se
                     Symbol = "Se"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolT = "i" Then
                     weight = 28.08553  'Si
                     Symbol = "Si"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolT = "r" Then
                     weight = 87.621  'Sr
                     Symbol = "Sr"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolT = "m" Then
                     weight = 150.362  'Sm
                     Symbol = "Sm"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolT = "c" Then
                     weight = 44.9559126  'Sc
                     Symbol = "Sc"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolT = "b" Then
                     weight = 121.75  'Sb
                     Symbol = "Sb"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolT = "n" Then
                     weight = 118.7107  'Sn
                     Symbol = "Sn"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 ElseIf symbolT = "g" Then
                     weight = 271.1335  'Sg
                     Symbol = "Sg"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "T"
-                symbolaa = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolaa = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolaa = "a" Then
                     weight = 180.947882  'Ta
                     Symbol = "Ta"
@@ -505,7 +505,7 @@ Partial Public Class Calculator
                     weight = 47.8671  'Ti
                     Symbol = "Ti"
                 End If
-                xxxxxx = xxxxxx + 1
+                readindex = readindex + 1
 
             Case "U"
                 ' U, V and W never look at the next character. The position stays on the letter
@@ -522,25 +522,25 @@ Partial Public Class Calculator
                 Symbol = "W"
 
             Case "X"
-                symbolX = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolX = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolX = "e" Then
                     weight = 131.2936  'Xe
                     Symbol = "Xe"
                 End If
-                xxxxxx = xxxxxx + 1
+                readindex = readindex + 1
 
             Case "Y"
                 weight = 88.905852  'Y
                 Symbol = "Y"
-                symbolU = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolU = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolU = "b" Then
                     weight = 173.0545  'Yb
                     Symbol = "Yb"
-                    xxxxxx = xxxxxx + 1
+                    readindex = readindex + 1
                 End If
 
             Case "Z"
-                symbolV = Mid(CStr(formulastring), CInt(xxxxxx + 1), 1)
+                symbolV = Mid(CStr(formulastring), CInt(readindex + 1), 1)
                 If symbolV = "n" Then
                     weight = 65.382  'Zn
                     Symbol = "Zn"
@@ -548,15 +548,15 @@ Partial Public Class Calculator
                     weight = 91.2242  'Zr
                     Symbol = "Zr"
                 End If
-                xxxxxx = xxxxxx + 1
+                readindex = readindex + 1
 
         End Select
 
-        ' xxxxxx is passed ByVal, so the increments above never reach the caller's variable. The
+        ' readindex is passed ByVal, so the increments above never reach the caller's variable. The
         ' advanced position leaves the function only through this assignment. It points at the
         ' last character consumed, not the one after it. For "NaCl" starting at 1 it is 2, and for
         ' "H2O" starting at 1 it stays 1, so the caller still has to step forward by one.
-        zzzzzz = xxxxxx
+        lastconsumed = readindex
 
         ' Assigning to the function name sets the return value, Double as declared above. It is 0
         ' when nothing matched.

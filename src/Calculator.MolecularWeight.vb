@@ -146,9 +146,9 @@ Partial Public Class Calculator
                     If weight > 0.0# Then liste(lastsymbol & Symbol & "   " & weight & " x " & lastcoefficient) : Symbol = "subT="
                     lastcoefficient = ""
                     weight = elementassign(formula, counter)
-                    ' elementassign leaves zzzzzz at the position it stopped at, so the loop
+                    ' elementassign leaves lastconsumed at the position it stopped at, so the loop
                     ' resumes after the symbol.
-                    counter = zzzzzz
+                    counter = lastconsumed
                     ' A zero weight rejects the formula.
                     If weight = 0.0# Then liste("   Incorrect formula.") : liste(" ") : Display.Text = "" : fulldisplay = "" : Exit Sub
 

@@ -119,7 +119,7 @@ Partial Public Class Calculator
 		' to engine. The loop stops right after "=" is handled, and anything after it is ignored.
 		For i As Integer = 2 To eqnlngth
 			character = characterassign(equationstring, i)
-			i = zzzzzz
+			i = lastconsumed
 			engine(character)
 			If character = "=" Then Exit For
 		Next 

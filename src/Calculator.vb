@@ -495,7 +495,7 @@ Partial Public Class Calculator
     Dim alphabet As String
     Dim paramlist As String
     Dim paramlist2 As String
-    Dim zzzzzz As Integer
+    Dim lastconsumed As Integer
     Dim lockouta As Integer
     Dim totalparams As Integer
     Dim psycho As Integer
