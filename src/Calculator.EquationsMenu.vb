@@ -268,7 +268,7 @@ Partial Public Class Calculator
 	
 	
 	
-	Sub equationsender(ByVal dummy1 As Object, ByVal dummy2 As Object, ByVal dummy3 As Object, ByVal dummy4 As Object)
+	Sub equationsender(ByVal equationname As Object, ByVal prompt As Object, ByVal startquad As Object, ByVal title As Object)
 		
 		If eror Then Exit Sub
 		
@@ -276,11 +276,11 @@ Partial Public Class Calculator
 		If operation <> "" Then Exit Sub
 		clear_Click(nosender, noargs)
 		ENTER.Visible = True
-		equation = dummy1
-		Display.Text = dummy2
-		quad = dummy3
-		liste(dummy4)
-		Select Case dummy4
+		equation = equationname
+		Display.Text = prompt
+		quad = startquad
+		liste(title)
+		Select Case title
 			Case "Quadratic Equations."
 				liste("aX^2 + bX + c = 0")
 				liste("")
@@ -393,22 +393,22 @@ Partial Public Class Calculator
 		equationsender2("givenYfindX", "input Y", "eqnquad", "nextainttog", "Given Y Find X.")
 	End Sub
 	
-	Sub equationsender2(ByVal dummy1 As Object, ByVal dummy2 As Object, ByVal dummy3 As Object, ByVal dummy4 As Object, ByVal dummy5 As Object)
+	Sub equationsender2(ByVal equationname As Object, ByVal prompt As Object, ByVal startquad As Object, ByVal toggle As Object, ByVal title As Object)
 		
 		If eror Then Exit Sub
 		
 		If operation <> "" Then Exit Sub
 		clear_Click(nosender, noargs)
 		ENTER.Visible = True
-		equation = dummy1
-		quad = dummy3
-		ainttog = dummy4
-		liste(dummy5)
+		equation = equationname
+		quad = startquad
+		ainttog = toggle
+		liste(title)
 		
-		If dummy1 = "daysbetweendates" Or dummy1 = "dayofweek" Or dummy1 = "bondprice" Then liste("Precede all dates with '@'.")
+		If equationname = "daysbetweendates" Or equationname = "dayofweek" Or equationname = "bondprice" Then liste("Precede all dates with '@'.")
 		
 		' The equation must start with ":". Otherwise the menu is cleared and no input is taken.
-		If dummy1 = "givenYfindX" Then
+		If equationname = "givenYfindX" Then
 			liste(equationstring)
 			' This exit leaves ENTER visible with no prompt set.
 			If equationstring = "" Then
@@ -423,7 +423,7 @@ Partial Public Class Calculator
 			liste("")
 		End If
 		
-		Display.Text = dummy2
+		Display.Text = prompt
 		If ainttog = "usercurve" Then
 			liste(usercurver)
 			liste(" ")
@@ -618,7 +618,7 @@ Partial Public Class Calculator
 		equationsender("amaxwithdrawal", "Principal", "P", "Annuity - Max. Withdrawal")
 	End Sub
 	
-	Sub callenterstat(ByVal dummy As Object, ByVal dummy2 As Object)
+	Sub callenterstat(ByVal statistic As Object, ByVal title As Object)
 		
 		If eror Then Exit Sub
 		If operation <> "" Then Exit Sub
@@ -631,14 +631,14 @@ Partial Public Class Calculator
 		carrypast = 0
 		ENTER.Visible = True
 		equation = "stddevgroup"
-		ainttog = dummy
+		ainttog = statistic
 		Display.Text = "value"
 		quad = "p"
 		meencount = 0
 		firstnumber = "0"
 		firstnumbersquared = 0
 		KK = 0
-		liste(dummy2)
+		liste(title)
 		liste("===================")
 		liste("value    pop.:    Statistic")
 		liste("----------------------------")
