@@ -95,17 +95,17 @@ Partial Public Class Calculator
     Private Sub CallWindow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CallWindow.Click
         graphics1.ShowDialog()
     End Sub
-    Function testeqn(ByVal xxxxx)
+    Function testeqn(ByVal atx)
         ' An equationselect with no matching case returns Nothing.
         Select Case equationselect
-            Case "line" : testeqn = linevalue(qda, qdb, xxxxx)
+            Case "line" : testeqn = linevalue(qda, qdb, atx)
             Case "userfunction"
-                x = Str(xxxxx)
+                x = Str(atx)
                 testeqn = calculateequation(equationstring)
-            Case "normalcurve" : testeqn = normalcurvevalue(meen, stddev, xxxxx)
-            Case "parabola" : testeqn = parabolavalue(p, sd, c, xxxxx)
-            Case "parabola2" : testeqn = parabolavalue(qda, qdb, qdc, xxxxx)
-            Case "cubic2" : testeqn = cubicvalue(qda, qdb, qdc, qdd, xxxxx)
+            Case "normalcurve" : testeqn = normalcurvevalue(meen, stddev, atx)
+            Case "parabola" : testeqn = parabolavalue(p, sd, c, atx)
+            Case "parabola2" : testeqn = parabolavalue(qda, qdb, qdc, atx)
+            Case "cubic2" : testeqn = cubicvalue(qda, qdb, qdc, qdd, atx)
         End Select
     End Function
     Private Sub AssignXfactor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AssignXfactor.Click

@@ -153,7 +153,7 @@ Partial Public Class Calculator
         End If
     End Sub
     Private Sub DisplayData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisplayData.Click
-        Dim xx, xxx, xxxx, yyy, yyyy As Single
+        Dim tickx, tox, fromx, toy, fromy As Single
         Dim rpen As New Pen(Color.Red, 1)
         Dim redbrush = New SolidBrush(Color.Red)
         Dim blackbrush = New SolidBrush(Color.Black)
@@ -166,8 +166,8 @@ Partial Public Class Calculator
         Dim string1 As String
         Dim rrr As String
         Dim aa() As Integer
-        xxxx = 0
-        yyyy = 0
+        fromx = 0
+        fromy = 0
         If skipload = 0 Then
             ' This handler covers the first pass. It is switched off after it and on again before
             ' the file is reopened for the second pass.
@@ -235,28 +235,28 @@ Partial Public Class Calculator
                     ' Maps a value into pixels. With Xcorr 2, xmin 0 and xmax 10, x = 5 gives 2 +
                     ' 384*5/10 = 194. With Ycorr 140, ymin 0 and ymax 4, y = 1 gives 140 - 35 =
                     ' 105.
-                    xxxx = fixxX((386 - Xcorr) * (xvalue - xmin) / (Xrange))
-                    yyyy = fixxY(Ycorr * (yvalue - ymin) / (Yrange))
+                    fromx = fixxX((386 - Xcorr) * (xvalue - xmin) / (Xrange))
+                    fromy = fixxY(Ycorr * (yvalue - ymin) / (Yrange))
                     ' Only this starting point is clamped. It is the start of the first segment,
                     ' so that first segment has zero length.
-                    If xxxx < 0 Then
-                        xxxx = -1
+                    If fromx < 0 Then
+                        fromx = -1
                     End If
-                    If xxxx > 388 Then
-                        xxxx = 388
+                    If fromx > 388 Then
+                        fromx = 388
                     End If
                 End If
-                xxx = fixxX((386 - Xcorr) * (xvalue - xmin) / (Xrange))
-                yyy = fixxY(Ycorr * (yvalue - ymin) / (Yrange))
+                tox = fixxX((386 - Xcorr) * (xvalue - xmin) / (Xrange))
+                toy = fixxY(Ycorr * (yvalue - ymin) / (Yrange))
                 Call newiXnewiYinrange()
-                PTgraphics.DrawLine(PTtool2, xxxx, yyyy, xxx, yyy)
+                PTgraphics.DrawLine(PTtool2, fromx, fromy, tox, toy)
                 ' Dots are drawn only when there are fewer than 30 points, or when operation is
                 ' "reg" or NOline is 1.
                 If elements < 30 Or operation = "reg" Or NOline = 1 Then
-                    PTgraphics.FillEllipse(blackbrush, xxx - 3, yyy - 3, 6, 6)
+                    PTgraphics.FillEllipse(blackbrush, tox - 3, toy - 3, 6, 6)
                 End If
-                xxxx = xxx
-                yyyy = yyy
+                fromx = tox
+                fromy = toy
             Loop
         Else
             Xrange = xmax - xmin
@@ -268,50 +268,50 @@ Partial Public Class Calculator
                 yvalue = Ypoint(i)
                 If ok = 0 Then
                     ok = 1
-                    xxxx = fixxX((386 - Xcorr) * (xvalue - xmin) / (Xrange))
-                    yyyy = fixxY(Ycorr * (yvalue - ymin) / (Yrange))
-                    If xxxx < 0 Then
-                        xxxx = -1
+                    fromx = fixxX((386 - Xcorr) * (xvalue - xmin) / (Xrange))
+                    fromy = fixxY(Ycorr * (yvalue - ymin) / (Yrange))
+                    If fromx < 0 Then
+                        fromx = -1
                     End If
-                    If xxxx > 388 Then
-                        xxxx = 388
+                    If fromx > 388 Then
+                        fromx = 388
                     End If
                 End If
-                xxx = fixxX((386 - Xcorr) * (xvalue - xmin) / (Xrange))
-                yyy = fixxY(Ycorr * (yvalue - ymin) / (Yrange))
+                tox = fixxX((386 - Xcorr) * (xvalue - xmin) / (Xrange))
+                toy = fixxY(Ycorr * (yvalue - ymin) / (Yrange))
                 Call newiXnewiYinrange()
                 ' Only the array path leaves out the connecting lines for "reg" or NOline; the
                 ' file path always draws them.
                 If operation = "reg" Or NOline = 1 Then
                 Else
-                    PTgraphics.DrawLine(PTtool2, xxxx, yyyy, xxx, yyy)
+                    PTgraphics.DrawLine(PTtool2, fromx, fromy, tox, toy)
                 End If
                 If elements < 30 Or operation = "reg" Or NOline = 1 Then
-                    PTgraphics.FillEllipse(blackbrush, xxx - 3, yyy - 3, 6, 6)
+                    PTgraphics.FillEllipse(blackbrush, tox - 3, toy - 3, 6, 6)
                 End If
-                xxxx = xxx
-                yyyy = yyy
+                fromx = tox
+                fromy = toy
             Next
         End If
         'DRAW x axis
-        yyyy = Ycorr
+        fromy = Ycorr
         'tic marks
-        yyy = Ycorr - 6
+        toy = Ycorr - 6
         ' One fifth of the axis length is taken as the spacing. For Xcorr 2 that raw value is
         ' 384/5 = 76.8.
         xtic = Val((processnumber1(Str((386 - Xcorr) / 5))))
-        For xx = Xcorr To 390 Step xtic
+        For tickx = Xcorr To 390 Step xtic
             ' Each tick is mirrored to the left of the origin, and the mirrored label shows the
             ' negated value.
-            position = Xcorr - (xx - Xcorr)
-            PTgraphics.DrawLine(rpen, xx, yyyy, xx, yyy)
-            PTgraphics.DrawLine(rpen, position, yyyy, position, yyy)
-            ' Inverts the mapping. With xx = Xcorr + 76.8, xmin 0 and Xrange 10, the label is 2.
-            labelvalue = processnumber1((Str((((xx - Xcorr) * Xrange / (386 - Xcorr)) + xmin))))
+            position = Xcorr - (tickx - Xcorr)
+            PTgraphics.DrawLine(rpen, tickx, fromy, tickx, toy)
+            PTgraphics.DrawLine(rpen, position, fromy, position, toy)
+            ' Inverts the mapping. With tickx = Xcorr + 76.8, xmin 0 and Xrange 10, the label is 2.
+            labelvalue = processnumber1((Str((((tickx - Xcorr) * Xrange / (386 - Xcorr)) + xmin))))
             If labelvalue <> 0 Then
-                ' count starts at 0 and advances with xx, so this x matches xx.
-                PTgraphics.DrawString(Trim(Str(labelvalue)), PTtext, redbrush, Xcorr + count * xtic - 11, yyyy + 1)
-                PTgraphics.DrawString(Trim(Str(-1 * labelvalue)), PTtext, redbrush, position - 11, yyyy + 1)
+                ' count starts at 0 and advances with tickx, so this x matches tickx.
+                PTgraphics.DrawString(Trim(Str(labelvalue)), PTtext, redbrush, Xcorr + count * xtic - 11, fromy + 1)
+                PTgraphics.DrawString(Trim(Str(-1 * labelvalue)), PTtext, redbrush, position - 11, fromy + 1)
             Else
             End If
             count = count + 1
@@ -326,29 +326,29 @@ Partial Public Class Calculator
             End If
         End If
         'DRAW y axis
-        xxx = -1
-        xxxx = 2
+        tox = -1
+        fromx = 2
         ytic = -1 * Ycorr / 5
         ' ytic is negative, so this steps down from the axis to the top. For Ycorr 140 that gives
         ' 140, 112, 84, 56, 28 and 0, and both ends are skipped.
         For i = Ycorr To 0 Step ytic
             If i <> Ycorr And i <> 0 Then
-                PTgraphics.DrawLine(rpen, Xcorr + xxx - 1, i, Xcorr + xxxx + 1, i)
+                PTgraphics.DrawLine(rpen, Xcorr + tox - 1, i, Xcorr + fromx + 1, i)
                 ' For i = 112 with Ycorr 140, ymin 0 and Yrange 4, the label is 28/140*4 = 0.8.
                 labelvalue = Val(processnumber1((Str(((Ycorr - i) / Ycorr * Yrange) + ymin))))
                 If Xcorr = 376 Then
-                    PTgraphics.DrawString(Trim(Str(labelvalue)), PTtext, redbrush, xxx - 28, i - 6)
+                    PTgraphics.DrawString(Trim(Str(labelvalue)), PTtext, redbrush, tox - 28, i - 6)
                 Else
-                    PTgraphics.DrawString(Trim(Str(labelvalue)), PTtext, redbrush, Xcorr + xxx + 4, i - 6)
+                    PTgraphics.DrawString(Trim(Str(labelvalue)), PTtext, redbrush, Xcorr + tox + 4, i - 6)
                 End If
             End If
         Next
-        yyyy = 0
+        fromy = 0
         If ymin < 0 And ymax > 0 Then
             If Abs(ymin) > 0.05 * (Yrange) Then
-                yyyy = fixxY(Abs(ymin) * (Ycorr) / Yrange)
-                PTgraphics.DrawLine(rpen, Xcorr, yyyy, Xcorr + 18, yyyy)
-                PTgraphics.DrawString("0", PTtext, redbrush, Xcorr + 20, yyyy - 6)
+                fromy = fixxY(Abs(ymin) * (Ycorr) / Yrange)
+                PTgraphics.DrawLine(rpen, Xcorr, fromy, Xcorr + 18, fromy)
+                PTgraphics.DrawString("0", PTtext, redbrush, Xcorr + 20, fromy - 6)
             End If
         End If
         GRbox.Refresh()
@@ -369,10 +369,10 @@ datafile:
     ''' <summary>
     ''' Uses the same scaling as the last plot, so the point lines up with the drawn axes.
     ''' </summary>
-    Public Sub placePOINT(ByVal xxx, ByVal yyy)
+    Public Sub placePOINT(ByVal pointx, ByVal pointy)
         Dim blueishbrush = New SolidBrush(Color.Green)
-        newiy = fixxY(Ycorr * (yyy - ymin) / (Yrange))
-        newix = fixxX((386 - Xcorr) * (xxx - xmin) / (Xrange))
+        newiy = fixxY(Ycorr * (pointy - ymin) / (Yrange))
+        newix = fixxX((386 - Xcorr) * (pointx - xmin) / (Xrange))
         newiXnewiYinrange()
         PTgraphics.FillEllipse(blueishbrush, newix - 3, newiy - 3, 6, 6)
         GRbox.Refresh()
