@@ -279,10 +279,10 @@ Partial Public Class Calculator
                         If super = 0 Then tapelist(rw - 1) = tapeback : tapeback = ""
                     End If
 
-                    If opp = 1 Then zzz = "+ "
-                    If opp = 2 Then zzz = "- "
-                    If opp = 3 Then zzz = "* "
-                    If opp = 4 Then zzz = "÷ "
+                    If opp = 1 Then oppsign = "+ "
+                    If opp = 2 Then oppsign = "- "
+                    If opp = 3 Then oppsign = "* "
+                    If opp = 4 Then oppsign = "÷ "
 
                     Select Case BASEset.Text
                         Case "oct"
@@ -297,7 +297,7 @@ Partial Public Class Calculator
 
                         If BASEset.Text = "TIM" Then
                             uncombtime(Display.Text)
-                            If super = 0 Then liste(zzz + hmstime)                       'change this option to
+                            If super = 0 Then liste(oppsign + hmstime)                       'change this option to
                             'active when in the base = hms set.
                         Else
 
@@ -305,15 +305,15 @@ Partial Public Class Calculator
 
                                 ' Only + and - rows go through money(); * and / rows show the raw
                                 ' display, indented.
-                                If Trim(zzz) = "+" Or Trim(zzz) = "-" Then
-                                    If super = 0 Then liste(zzz & money(Display.Text) & memred)
+                                If Trim(oppsign) = "+" Or Trim(oppsign) = "-" Then
+                                    If super = 0 Then liste(oppsign & money(Display.Text) & memred)
                                 Else
-                                    If super = 0 Then liste(zzz + "   " + Display.Text + memred)
+                                    If super = 0 Then liste(oppsign + "   " + Display.Text + memred)
                                 End If
 
                             Else
                                 If iACTIVE = 0 And pACTIVE = 0 Then
-                                    If super = 0 Then liste(zzz + Display.Text + memred)
+                                    If super = 0 Then liste(oppsign + Display.Text + memred)
                                 Else
 
                                     Display.Text = Trim(Display.Text)
@@ -337,13 +337,13 @@ Partial Public Class Calculator
                                             firsthalf = VB.Left(Display.Text, pparsub - 1)
                                             secondhalf = VB.Right(Display.Text, textlength - pparsub)
                                             If IsNumeric(firsthalf) = True And IsNumeric(secondhalf) = True Then
-                                                If super = 0 Then liste(zzz + firsthalf + " +  i * (" + secondhalf + ")")
+                                                If super = 0 Then liste(oppsign + firsthalf + " +  i * (" + secondhalf + ")")
                                             End If
                                         Else
                                             If findpos2(Display.Text, "\") <> 0 Then
-                                                If super = 0 Then liste(zzz + Display.Text + "°  polar")
+                                                If super = 0 Then liste(oppsign + Display.Text + "°  polar")
                                             Else
-                                                If super = 0 Then liste(zzz + Display.Text)
+                                                If super = 0 Then liste(oppsign + Display.Text)
                                             End If
                                             Display.Text = POLtoREC(Display.Text)
                                         End If

@@ -637,7 +637,7 @@ Partial Public Class Calculator
     Dim spaces As String
     Dim z As String
     Dim zz As String
-    Dim zzz As String
+    Dim oppsign As String
     Dim striing As String
     Dim letter As String
     Dim rrr As Short
