@@ -57,7 +57,7 @@ Partial Public Class Calculator
                 Exit Sub
             End If
         End If
-        If skipload = 0 Then liste("Data Points= " & CType(bars, String))
+        If skipload = 0 Then liste("Data Points= " & bars)
         ymean = Ysum / bars
         If skipload = 0 Then liste("Data Mean= " & processnumber1(Str(ymean)))
         If ymax > 0 And ymin >= 0 Then
@@ -350,9 +350,9 @@ Partial Public Class Calculator
             Case "userfunction"
                 liste("Display image created for:")
                 liste(equationstring)
-                liste("Ymax= " & CType(ymax, String))
-                liste("Ymin= " & CType(ymin, String))
-                liste("Xfactor= " & CType(Xfactor, String))
+                liste("Ymax= " & ymax)
+                liste("Ymin= " & ymin)
+                liste("Xfactor= " & Xfactor)
                 liste("")
         End Select
 
