@@ -371,7 +371,7 @@ Partial Public Class Calculator
                         inputline = Trim(inputline)
                         findposition = 0
                         findposition = findpos2(Trim(inputline), " ")
-                        If findposition = 0 Then findposition = findpos2(inputline, Chr(9))
+                        If findposition = 0 Then findposition = findpos2(inputline, vbTab)
                         If findposition Then
                             lengthoffile = Len(inputline)
                             'numeric values followed by tab or space
@@ -432,7 +432,7 @@ Partial Public Class Calculator
 
                             findposition = 0
                             findposition = findpos2(Trim(inputline), " ")
-                            If findposition = 0 Then findposition = findpos2(inputline, Chr(9))
+                            If findposition = 0 Then findposition = findpos2(inputline, vbTab)
                             If findposition Then
                                 lengthoffile = Len(inputline)
                                 'numeric values followed by tab or space
@@ -476,7 +476,7 @@ Partial Public Class Calculator
 
                         findposition = 0
                         findposition = findpos2(Trim(inputline), " ")
-                        If findposition = 0 Then findposition = findpos2(inputline, Chr(9))
+                        If findposition = 0 Then findposition = findpos2(inputline, vbTab)
                         lengthoffile = Len(inputline)
                         If findposition Then
                             If (dataction = "LReg") Or (dataction = "MReg") Then
@@ -513,7 +513,7 @@ Partial Public Class Calculator
 
                                     findposition = 0
                                     findposition = findpos2(Trim(inputline), " ")
-                                    If findposition = 0 Then findposition = findpos2(inputline, Chr(9))
+                                    If findposition = 0 Then findposition = findpos2(inputline, vbTab)
                                     lengthoffile = Len(inputline)
 
                                     inputsupport()

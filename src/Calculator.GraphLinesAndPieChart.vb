@@ -216,7 +216,7 @@ Partial Public Class Calculator
                     ' "12.5 Rent" gives entry " 12.5" and label "Rent".
                     findposition = 0 : findposition = findpos2(s, " ")
                     If findposition = 0 Then
-                        findposition = findpos2(s, Chr(9))
+                        findposition = findpos2(s, vbTab)
                     End If
                     If findposition <> 0 Then
                         Dim Len_s As Single

@@ -61,7 +61,7 @@ Partial Public Class Calculator
             ' space, or else its first tab, into a label and a value: "rent 450" gives label
             ' "rent" and value 450, stored as an absolute value.
             findposition = findpos2(fulldisplay, " ")
-            If findposition = 0 Then findposition = findpos2(fulldisplay, Chr(9))
+            If findposition = 0 Then findposition = findpos2(fulldisplay, vbTab)
             If findposition <> 0 Then
                 labels(etotal) = Trim(VB.Left(fulldisplay, findposition - 1))
                 entries(etotal) = Str(System.Math.Abs(Val(Trim(VB.Right(fulldisplay, length - findposition)))))

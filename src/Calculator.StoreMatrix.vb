@@ -11,7 +11,7 @@ Partial Public Class Calculator
                 ' Tabs go only between columns, so 3 columns give "a<tab>b<tab>c" with no trailing
                 ' tab.
                 If j < Mcols Then
-                    textline = textline & invrse(iii, j) & Chr(9)
+                    textline = textline & invrse(iii, j) & vbTab
                 Else
                     textline = textline & invrse(iii, j)
                 End If
