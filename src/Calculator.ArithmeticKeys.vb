@@ -22,13 +22,13 @@ Partial Public Class Calculator
             End If
             ' In running-total mode the key goes through director and records the operator.
             ' directed is cleared again afterwards, so later presses take this path as well and
-            ' not allfunck_Click.
+            ' not applyoperation.
             If directed = 0 And runningtotal = 1 Then
                 director()
                 operation = "/"
                 directed = 0
             Else
-                allfunck_Click()
+                applyoperation()
             End If
         End If
 
@@ -40,7 +40,7 @@ Partial Public Class Calculator
         Dim ua As String
         If eror = 0 Then
             If BASEset.Text <> "dec" Then Exit Sub
-            fixdecimal_Click()
+            fixdecimal()
             If operation = "i" Then Exit Sub
             ' Square root only works on plain reals. While a complex or polar value is locked in,
             ' the key does nothing.
@@ -124,7 +124,7 @@ Partial Public Class Calculator
         Dim a As Double
         If eror = 0 Then
             If BASEset.Text <> "dec" Then Exit Sub
-            fixdecimal_Click()
+            fixdecimal()
             If operation = "i" Then Exit Sub
             If scrll <> 0 Then
                 scrll = -1
@@ -236,7 +236,7 @@ Partial Public Class Calculator
                 operation = "-"
                 directed = 0
             Else
-                allfunck_Click()
+                applyoperation()
             End If
         End If
 
@@ -292,7 +292,7 @@ Partial Public Class Calculator
                 operation = "*"
                 directed = 0
             Else
-                allfunck_Click()
+                applyoperation()
             End If
         End If
 

@@ -85,14 +85,14 @@ Partial Public Class Calculator
         RejectDefault = 0
     End Sub
     Function calculateequation(ByVal equationstrng As Object)
-        ' super and skip are 1 only while UserFunction_Click evaluates the equation text with x1x1
+        ' super and skip are 1 only while runuserfunction evaluates the equation text with x1x1
         ' as x.
         lockout3 = 0
         Display.Text = equationstrng
         x1x1 = Str(x)
         super = 1
         skip = 1
-        Call UserFunction_Click(nosender, noargs)
+        Call runuserfunction(nosender, noargs)
         skip = 0
         super = 0
         ' On overflow the function returns its default value and nothing is read from Display.

@@ -41,7 +41,7 @@ Partial Public Class Calculator
             End If
 
 
-            fixdecimal_Click() ' this corrects error which occurs if user fails to longpress allccbe after using the little equal prior to the conversion operation.
+            fixdecimal() ' this corrects error which occurs if user fails to longpress allccbe after using the little equal prior to the conversion operation.
 
             response = 0 '0= false on input error, and last number op not flashing, response is 1 on last number op error. It means no execution of any sort
             response = qualify(Display.Text)

@@ -393,7 +393,7 @@ Partial Public Class Calculator
                                 xpresent = 0
                                 super = 1
                                 skip = 1
-                                UserFunction_Click(nosender, noargs)
+                                runuserfunction(nosender, noargs)
                                 skip = 0
                                 super = 0
                                 fitvalue = Display.Text

@@ -17,7 +17,7 @@ Partial Public Class Calculator
         fractionalanswerhandler = datastring
 
     End Function
-	Private Sub fixdecimal_Click()
+	Private Sub fixdecimal()
 		If Not IsNumeric(Trim(Decimalplaces.Text)) Then
 			Decimalplaces.Text = "6"
 		End If

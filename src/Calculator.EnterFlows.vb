@@ -8,7 +8,7 @@ Partial Public Class Calculator
     ''' </summary>
     Private Sub ENTER_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ENTER.Click
         If eror <> 0 Then Exit Sub
-        ' allfunck_Click and ythpower clear equation but leave ENTER visible.
+        ' applyoperation and ythpower clear equation but leave ENTER visible.
         If equation = "" Then equal.Focus() : Exit Sub
         Select Case equation
             Case "quadratic", "cubic"

@@ -44,7 +44,7 @@ Partial Public Class Calculator
                         If Mid(alphabet, i, 1) = Mid(Trim(fulldisplay), j, 1) Then unlock = 1 : sumofsquares() : Exit Sub
                     Next j
                 Next i
-                UserFunction_Click(nosender, noargs)
+                runuserfunction(nosender, noargs)
                 Exit Sub
             End If
 
@@ -52,7 +52,7 @@ Partial Public Class Calculator
             ' keeps it from running again.
             If xpresent = 1 And lockout2 = 1 Then 'detects when 'X' is active in an open UserFunction.
                 lockout2 = 2
-                UserFunction_Click(nosender, noargs)
+                runuserfunction(nosender, noargs)
                 Exit Sub
             End If
 

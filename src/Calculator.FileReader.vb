@@ -58,7 +58,7 @@ Partial Public Class Calculator
                 Case "UDF"
                     processequation(Display.Text)
                     Display.Text = finalfulldisplay
-                    UserFunction_Click(nosender, noargs)
+                    runuserfunction(nosender, noargs)
                     ' UDF goes on when either x is present or memoryX is nonzero. This exit
                     ' comes before the file is opened, so there is nothing to close.
                     If (xpresent = 0) And (memoryX = 0) Then
@@ -68,7 +68,7 @@ Partial Public Class Calculator
                 Case "UDF2"
                     processequation(Display.Text)
                     Display.Text = finalfulldisplay
-                    UserFunction_Click(nosender, noargs)
+                    runuserfunction(nosender, noargs)
                     If (xpresent = 0) Or (ypresent = 0) Then
                         Display.Text = "X & Y needed."
                         Exit Sub
@@ -418,7 +418,7 @@ Partial Public Class Calculator
                         If (xpresent = 1) And (ypresent = 0) Then
                             If IsNumeric(inputline) Then
                                 Display.Text = inputline
-                                UserFunction_Click(nosender, noargs)
+                                runuserfunction(nosender, noargs)
                             Else
                                 Display.Text = "Bad Data File"
                                 FileClose()
@@ -438,7 +438,7 @@ Partial Public Class Calculator
                                 'numeric values followed by tab or space
                                 Display.Text = Trim(Strings.Left(inputline, findposition - 1))
                                 If IsNumeric(Display.Text) Then
-                                    UserFunction_Click(nosender, noargs)
+                                    runuserfunction(nosender, noargs)
                                 Else
                                     Display.Text = "Bad Data File"
                                     FileClose()
@@ -449,7 +449,7 @@ Partial Public Class Calculator
                                 Display.Text = Trim(Strings.Right(inputline, lengthoffile - findposition))
                                 If IsNumeric(Display.Text) Then
 
-                                    UserFunction_Click(nosender, noargs)
+                                    runuserfunction(nosender, noargs)
                                 Else
                                     Display.Text = "Bad Data File"
                                     FileClose()
@@ -459,7 +459,7 @@ Partial Public Class Calculator
                             Else
                                 If IsNumeric(inputline) Then
                                     Display.Text = inputline
-                                    UserFunction_Click(nosender, noargs)
+                                    runuserfunction(nosender, noargs)
 
                                 Else
                                     Display.Text = "Bad Data File"

@@ -39,7 +39,7 @@ Partial Public Class Calculator
                 skip = 1
                 ' The super and skip flags are set only around this call, and the result is read
                 ' back from Display.Text.
-                UserFunction_Click(nosender, noargs)
+                runuserfunction(nosender, noargs)
                 skip = 0
                 super = 0
 

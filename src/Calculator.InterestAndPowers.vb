@@ -265,7 +265,7 @@ jgf:
 			If BASEset.Text <> "dec" Then Exit Sub
 			If iLOCK <> 0 Or pLOCK <> 0 Then Exit Sub
 			equation = ""
-			Call fixdecimal_Click()
+			Call fixdecimal()
 			If operation = "i" Then Exit Sub
 			If scrll <> 0 Then
 				scrll = -1

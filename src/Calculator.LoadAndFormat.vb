@@ -306,7 +306,7 @@ err123:
     ''' because "E-" shows a sign only for negative exponents.
     ''' </summary>
     Public Sub formator(ByVal numb)
-        Call fixdecimal_Click() : Dim corr As String : corr = Trim(Decimalplaces.Text)
+        Call fixdecimal() : Dim corr As String : corr = Trim(Decimalplaces.Text)
         If corr = "0" Then
             savver = Format(CDbl(numb), "0E-00")
         Else

@@ -346,7 +346,7 @@ Partial Public Class Calculator
 			If eror <> 0 Then Exit Sub
 			' SUSPEND CURRENCY: a sum already begun goes on in Real, which keeps its own first number.
 			If Label4.Text = "Currency" Then ChkCurrency_Click(nosender, noargs) : firstnumber = firstnumberc
-			fixdecimal_Click()
+			fixdecimal()
 			' A constant is inserted only when no number is being typed.
 			If digitcount = 0 Then
 				inputsupport()

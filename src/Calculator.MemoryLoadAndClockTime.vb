@@ -590,7 +590,7 @@ err:
 			directed = 0
 			Exit Sub
 		End If
-		allfunck_Click()
+		applyoperation()
 	End Sub
 	
     Sub writeout()

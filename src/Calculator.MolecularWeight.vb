@@ -11,7 +11,7 @@ Partial Public Class Calculator
         If unlock = 1 Then sumofsquares() : Exit Sub
         ' This branch needs lockout2 = 1, so setting it to 2 first means it is not taken again
         ' while lockout2 stays 2.
-        If (xpresent = 1 Or memoryX = 1) And lockout2 = 1 Then lockout2 = 2 : UserFunction_Click(nosender, noargs) : Exit Sub
+        If (xpresent = 1 Or memoryX = 1) And lockout2 = 1 Then lockout2 = 2 : runuserfunction(nosender, noargs) : Exit Sub
         ' Only display text starting with ":" goes on to the alphabet check or the user function.
         If Microsoft.VisualBasic.Left(Trim(fulldisplay), 1) <> ":" Then Exit Sub
         ' Each of the first 25 characters of alphabet is compared with each of the first 25
@@ -21,7 +21,7 @@ Partial Public Class Calculator
                 If Mid(alphabet, i, 1) = Mid(Trim(fulldisplay), j, 1) Then unlock = 1 : sumofsquares() : Exit Sub
             Next
         Next
-        UserFunction_Click(nosender, noargs)
+        runuserfunction(nosender, noargs)
     End Sub
 
     ' Molecular Weight

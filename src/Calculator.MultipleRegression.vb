@@ -190,7 +190,7 @@ rescue:
             Exit Sub
         End If
 
-        fixdecimal_Click()
+        fixdecimal()
 
         press = constants_Renamed.Text
 
@@ -393,7 +393,7 @@ L0:
                 ReDim Preserve X1input(bloat), X2input(bloat), Y2input(bloat)
             End If
 
-            fixdecimal_Click()
+            fixdecimal()
 
             If Display.Text <> "" Then
 

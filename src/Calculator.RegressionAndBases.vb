@@ -30,7 +30,7 @@ Partial Public Class Calculator
 				ReDim Preserve Xinput(bloat)
 				ReDim Preserve Yinput(bloat)
 			End If
-			fixdecimal_Click()
+			fixdecimal()
 			If Display.Text <> ""
 				' The prompts are not data and must not be validated as numbers.
 				If Display.Text = "input X" Or Display.Text = "input Y"

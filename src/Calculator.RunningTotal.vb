@@ -8,7 +8,7 @@ Partial Public Class Calculator
     ''' Combines the displayed entry with the running total using opp, prints the row on the paper
     ''' tape, updates the running statistics and then shows the result in the current base.
     ''' </summary>
-    Private Sub allfunck_Click()
+    Private Sub applyoperation()
 
         Dim pparsub As Short
         Dim textlength As Short
@@ -30,7 +30,7 @@ Partial Public Class Calculator
 
             unlock3 = 0
 
-            fixdecimal_Click()
+            fixdecimal()
 
             equation = ""
             response = 0

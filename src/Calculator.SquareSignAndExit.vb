@@ -45,7 +45,7 @@ end1:
         ' In TIM mode the display goes through hmstosecs before squaring, unless TIMlock is set.
         If BASEset.Text = "TIM" And TIMlock = 0 Then hmstosecs()
 
-        fixdecimal_Click()
+        fixdecimal()
         If operation = "i" Then Exit Sub
 
         If scrll Then

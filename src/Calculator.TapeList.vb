@@ -42,7 +42,7 @@ L0:     Display.Text = "in list."
     End Sub
 
     Sub entrycheck()
-        fixdecimal_Click()
+        fixdecimal()
         ' Prompt labels skip qualify, so a prompt still showing is not rejected as a bad number.
         If Display.Text = "input n (0)" Or Display.Text = "P (atm)" Or Display.Text = "vol. (l)" Or Display.Text = "temp. (°C)" Or Display.Text = "moles" Or Display.Text = "temp. (K)" Then
         Else

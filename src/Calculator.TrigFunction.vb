@@ -20,7 +20,7 @@ Partial Public Class Calculator
 		If BASEset.Text <> "dec" Then Exit Sub
 		
 		If eror <> 0 Then Exit Sub
-		fixdecimal_Click()
+		fixdecimal()
 		response = 0
 		response = qualify(Display.Text)
 		If response = 0 Then

@@ -30,7 +30,7 @@ Partial Public Class Calculator
 			bttn9_Click(nosender, noargs)
 		End If
 	End Sub
-	Private Sub UserFunction_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub runuserfunction(ByVal sender As System.Object, ByVal e As System.EventArgs)
 		Dim character, y As String
 		Dim s As String
 		'working interface
