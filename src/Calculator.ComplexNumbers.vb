@@ -4,8 +4,6 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Public Class Calculator
     Inherits System.Windows.Forms.Form
-#Region "constants/ variables"
-#End Region
 
     Private Sub TimeStampPostLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimeStampPostLabel.Click
         ' Clicks are ignored while an error is pending, so the timer can be neither started nor
@@ -307,6 +305,4 @@ Partial Public Class Calculator
         ' 57.29577951308232 is 180/π, the degrees-per-radian factor; it is 1 when radians are off.
         If SelectRadians.Checked Then RADcon = 57.29577951308232 Else RADcon = 1
     End Sub
-#Region "windowsformdesigner"
-#End Region
 End Class

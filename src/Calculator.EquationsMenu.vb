@@ -4,9 +4,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Public Class Calculator
 	Inherits System.Windows.Forms.Form
 
-#Region "Windows Form Designer generated code "
-#End Region 
-
 	''' <summary>
 	''' Opening a bracket pushes the whole pending calculation onto the parallel stack arrays and
 	''' starts a fresh inner expression. CP_Click pops it back.

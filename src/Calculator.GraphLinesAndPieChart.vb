@@ -4,8 +4,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Public Class Calculator
 	Inherits System.Windows.Forms.Form
     'graphic items
-#Region "Old Shared Variables for Graphics"
-#End Region
 #Region "Old Graphics Files, condensed"
     Public Sub linefromdata(ByVal aaa, ByVal bbb, ByVal ccc, ByVal ddd, ByVal eee, ByVal fff, ByVal ggg, ByVal hhh, ByVal kkk)
         '                     has parameters list   use value of parameter, p1 --           replaced with number.

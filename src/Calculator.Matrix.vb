@@ -1,10 +1,6 @@
 Partial Public Class Calculator
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     ''' <summary>
     ''' Replaces every occurrence of the one-character letter with the trimmed value. The loop end
     ''' is fixed when the For starts, so it is widened by the growth in length. For "a+a" and "12",

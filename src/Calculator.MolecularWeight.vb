@@ -1,10 +1,6 @@
 Partial Public Class Calculator
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     Private Sub FunctionSender_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FunctionSender.Click
         If eror <> 0 Then Exit Sub
         If myfunction <> "" Then sumofsquares() : Exit Sub
