@@ -514,7 +514,7 @@ Partial Public Class Calculator
                             If pACTIVE = 1 Then
                                 Dim j As Short
                                 Dim length As Short
-                                Dim aaa, bbb As String
+                                Dim angle, magnitude As String
                                 length = Len(savver)
                                 j = findpos2(savver, "\")
                                 ' Fills in a missing magnitude or angle with 0 so the split below
@@ -525,11 +525,11 @@ Partial Public Class Calculator
                                 If j = length Then savver = savver & " 0"
                                 length = Len(savver)
                                 j = findpos2(savver, "\")
-                                bbb = Trim(VB.Left(savver, j - 1))
-                                aaa = Trim(VB.Right(savver, length - j))
-                                bbb = processnumber1(bbb)
-                                aaa = processnumber1(aaa)
-                                If aaa = 0 Then savver = bbb Else savver = bbb & " \ " & aaa
+                                magnitude = Trim(VB.Left(savver, j - 1))
+                                angle = Trim(VB.Right(savver, length - j))
+                                magnitude = processnumber1(magnitude)
+                                angle = processnumber1(angle)
+                                If angle = 0 Then savver = magnitude Else savver = magnitude & " \ " & angle
                             End If
                         End If
                     End If
