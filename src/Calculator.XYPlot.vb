@@ -164,7 +164,7 @@ Partial Public Class Calculator
         Dim xtic, ytic As Double
         Dim position, zero As Single
         Dim string1 As String
-        Dim rrr As String
+        Dim dataline As String
         Dim aa() As Integer
         fromx = 0
         fromy = 0
@@ -180,20 +180,20 @@ Partial Public Class Calculator
                 ' The first pass only finds the bounds and the count, because scaling every point
                 ' needs the full range before anything is drawn.
                 Do While Not EOF(1)
-                    Input(1, rrr)
-                    rrr = Trim(rrr)
+                    Input(1, dataline)
+                    dataline = Trim(dataline)
                     findposition = 0
                     ' A space takes precedence over a tab as the separator.
-                    findposition = findpos2(rrr, " ")
-                    If findposition = 0 Then findposition = findpos2(rrr, ControlChars.Tab)
+                    findposition = findpos2(dataline, " ")
+                    If findposition = 0 Then findposition = findpos2(dataline, ControlChars.Tab)
                     ' A line with neither separator keeps the previous X and Y values and is still
                     ' counted in elements.
                     If findposition <> 0 Then
-                        line_count = Len(rrr)
+                        line_count = Len(dataline)
                         ' With the separator at position p, X is the first p-1 characters and Y is
                         ' the last Len-p characters.
-                        xvalue = CDbl(Trim(Strings.Left(rrr, findposition - 1)))
-                        yvalue = CDbl(Trim(Strings.Right(rrr, line_count - findposition)))
+                        xvalue = CDbl(Trim(Strings.Left(dataline, findposition - 1)))
+                        yvalue = CDbl(Trim(Strings.Right(dataline, line_count - findposition)))
                     End If
                     If xvalue > xmax Then xmax = xvalue
                     If xvalue < xmin Then xmin = xvalue
@@ -219,16 +219,16 @@ Partial Public Class Calculator
             On Error GoTo datafile
             FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
             Do While Not EOF(1)
-                Input(1, rrr)
-                rrr = Trim(rrr)
+                Input(1, dataline)
+                dataline = Trim(dataline)
                 findposition = 0
-                findposition = findpos2(rrr, " ")
-                If findposition = 0 Then findposition = findpos2(rrr, ControlChars.Tab)
+                findposition = findpos2(dataline, " ")
+                If findposition = 0 Then findposition = findpos2(dataline, ControlChars.Tab)
                 ' As in the first pass, a line with neither separator keeps the previous values.
                 If findposition <> 0 Then
-                    line_count = Len(rrr)
-                    xvalue = CDbl(Trim(Strings.Left(rrr, findposition - 1)))
-                    yvalue = CDbl(Trim(Strings.Right(rrr, line_count - findposition)))
+                    line_count = Len(dataline)
+                    xvalue = CDbl(Trim(Strings.Left(dataline, findposition - 1)))
+                    yvalue = CDbl(Trim(Strings.Right(dataline, line_count - findposition)))
                 End If
                 If ok = 0 Then
                     ok = 1
