@@ -7,8 +7,8 @@ Partial Public Class Calculator
 
     ''' <summary>
     ''' Runs as a state machine across several calls. The first call (lockouta 0) lists the
-    ''' parameters and prompts for the first one. Later calls store each value (psycho 1) and the
-    ''' iteration count (psycho 3). The call that takes the weight exponent, and any call after it,
+    ''' parameters and prompts for the first one. Later calls store each value (fitstep 1) and the
+    ''' iteration count (fitstep 3). The call that takes the weight exponent, and any call after it,
     ''' reads the data file and runs the fit.
     ''' </summary>
     Sub sumofsquares()
@@ -80,7 +80,7 @@ Partial Public Class Calculator
 
             'Prompt inputs for each parameter
             iii = 1
-            psycho = 1
+            fitstep = 1
             Display.Text = "Input " + Mid(paramlist, iii, 1)
             operationexecute = 1
             decimalcount = 0
@@ -101,7 +101,7 @@ Partial Public Class Calculator
                 soslock = 1
             End If
 
-            If psycho = 1 Then
+            If fitstep = 1 Then
                 paramvalue(iii) = ""
 
                 ' A non-numeric entry leaves the value empty, and it becomes "1" when the fit
@@ -121,7 +121,7 @@ Partial Public Class Calculator
 
                     'Prompt input for number of iterations and weight exponent
                     Display.Text = "Iteration(" + CStr(converge) + ")"
-                    psycho = 3
+                    fitstep = 3
 
                 Else 'iii <= totalparams
 
@@ -131,9 +131,9 @@ Partial Public Class Calculator
 
                 End If
 
-            Else 'Not psycho = 1 
+            Else 'Not fitstep = 1 
 
-                If psycho = 3 Then
+                If fitstep = 3 Then
 
                     If IsNumeric(Display.Text) Then
 
@@ -144,12 +144,12 @@ Partial Public Class Calculator
                     End If
 
                     ' Advances even on a non-numeric entry, keeping the previous converge.
-                    psycho = 5
+                    fitstep = 5
                     Display.Text = "Wght Exp (" + CStr(weightexp) + ") "
 
                 Else
 
-                    If psycho = 5 Then
+                    If fitstep = 5 Then
 
                         If IsNumeric(Display.Text) Then
 
@@ -161,7 +161,7 @@ Partial Public Class Calculator
 
                         ' There is no Else here, so the weight-exponent call falls through and
                         ' starts the fit at once.
-                        psycho = 7
+                        fitstep = 7
 
                     End If
 

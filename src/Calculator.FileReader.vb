@@ -3,9 +3,9 @@ Partial Public Class Calculator
 
     Private Sub filereader(ByVal dataction)
 
-        ' The action is kept in dattion as well, so other handlers can read it after this
+        ' The action is kept in dataactionhold as well, so other handlers can read it after this
         ' method returns.
-        dattion = dataction
+        dataactionhold = dataction
         scrll = 6
         ' This mean_Click call runs before the dialog opens, so it still happens when the user
         ' cancels.
@@ -554,7 +554,7 @@ Partial Public Class Calculator
                 End Select
             End While
 
-            ' dataction is a ByVal parameter, so clearing it only affects this call. dattion
+            ' dataction is a ByVal parameter, so clearing it only affects this call. dataactionhold
             ' keeps the action.
             dataction = ""
             FileClose()

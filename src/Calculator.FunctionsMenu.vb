@@ -173,7 +173,7 @@ Partial Public Class Calculator
         ' iii starts at 1 and the prompt asks for A, which is the first letter of every list
         ' passed in here.
         iii = 1
-        psycho = 1
+        fitstep = 1
 
 
         Display.Text = "Input A"

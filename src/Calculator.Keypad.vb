@@ -544,7 +544,7 @@ badfile:
         unlock3 = 0
 
         iii = 0
-        dattion = ""
+        dataactionhold = ""
         x1x1 = 0
         y1y1 = 0
         open1 = 0
@@ -557,7 +557,7 @@ badfile:
         lockout3 = 0
         lockouta = 0
         lockout4 = 0
-        psycho = 0
+        fitstep = 0
         totalparams = 0
         xpresent = 0
         ypresent = 0

@@ -143,7 +143,7 @@ Partial Public Class Calculator
 			If IsNumeric(Display.Text) Then
 				processnumber(Display.Text)
 			End If
-			If dattion = "UDF2" Then
+			If dataactionhold = "UDF2" Then
 				' open1 is a String compared with a number under Option Strict Off. The table
 				' header prints until open1 becomes "1".
 				If open1 = 0 Then
@@ -173,7 +173,7 @@ Partial Public Class Calculator
 				processnumber(Display.Text)
 			End If
 			yfromfunction = stump
-			If dattion = "UDF" Then
+			If dataactionhold = "UDF" Then
 				If open1 = 0 Then
 					open1 = CStr(1)
 					liste("   x        Y")

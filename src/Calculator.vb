@@ -498,9 +498,9 @@ Partial Public Class Calculator
     Dim lastconsumed As Integer
     Dim lockouta As Integer
     Dim totalparams As Integer
-    Dim psycho As Integer
+    Dim fitstep As Integer
     Dim unlock As Integer
-    Dim dattion As String
+    Dim dataactionhold As String
     Dim intmode As String
     Dim super As Integer
     Dim rwhold As Integer
