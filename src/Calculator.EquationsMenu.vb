@@ -359,10 +359,10 @@ Partial Public Class Calculator
 	''' makes sure it is printed at most once.
 	''' </summary>
 	Sub loadmemequation()
-		Dim issue As Short
-		For issue = 1 To VB.Len(fulldisplay)
-			If VB.Mid(fulldisplay, issue, 1) = "m" Then
-				If IsNumeric(VB.Mid(fulldisplay, issue + 1, 1)) Then
+		Dim place As Short
+		For place = 1 To VB.Len(fulldisplay)
+			If VB.Mid(fulldisplay, place, 1) = "m" Then
+				If IsNumeric(VB.Mid(fulldisplay, place + 1, 1)) Then
 					liste(fulldisplay)
 					
 					Exit For
