@@ -1,4 +1,4 @@
-Public Class MendTests
+Public Class RulesAndFilesTests
     <Fact>
     Public Sub CurrencyFormatAndBarGraph()
         Using s As New Session()
