@@ -396,7 +396,6 @@ Partial Public Class Calculator
     Dim weightexp As Short
     Dim dataX() As String
     Dim dataY() As String
-    Dim sdsd As Single
     ''' <summary>
     ''' Matrix cells are held as strings, so every arithmetic step converts them to numbers and
     ''' back. Those conversions use the current culture's number format. The same ReDim Preserve
@@ -468,7 +467,6 @@ Partial Public Class Calculator
     ''' so prices and durations in these Single fields lose cents at that size.
     ''' </summary>
     Dim Price As Single
-    Dim yyy As Single
     Dim Njj As Single
     Dim RVV As Single
     Dim DV As Single
@@ -536,7 +534,6 @@ Partial Public Class Calculator
     ''' as Math.Exp.
     ''' </summary>
     Dim exp As Integer
-    Public aaaaaa As String
     Dim equation As String
     Dim quad As String
     Dim c As Double

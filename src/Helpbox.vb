@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Friend Class Helpbox
-	Private helpboxObject As New Object
 
 	Private Shared m_vb6FormDefInstance As Helpbox
 	Private Shared m_InitializingDefInstance As Boolean

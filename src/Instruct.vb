@@ -3,7 +3,6 @@ Option Explicit On
 
 Friend Class Instruct
 	Inherits System.Windows.Forms.Form
-	Dim instructObject As New Object
 
 #Region "Upgrade Support "
 	Private Shared m_vb6FormDefInstance As Instruct
