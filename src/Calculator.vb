@@ -526,7 +526,6 @@ Partial Public Class Calculator
     Dim nmusqrd As Double
     Dim loc As Integer
     Dim con As Integer
-    Dim datcation As String
     Dim len22 As Integer
     Dim baseincrement As Integer
     ''' <summary>
@@ -591,13 +590,10 @@ Partial Public Class Calculator
     Dim area2 As Single
     Dim nosender As Integer
     Dim jfact As Double
-    Dim stuump As Double
     Dim displaytext2 As String
     Dim fulldisplay As String
     Dim goeror As Integer
     Dim togle As Integer
-    Dim togled As Integer
-    Dim togle2 As Integer
     Dim suppress As Integer
     Dim suppressed1 As Integer
     Dim scrollused As Integer
@@ -637,7 +633,6 @@ Partial Public Class Calculator
     Dim oppsign As String
     Dim striing As String
     Dim letter As String
-    Dim rrr As Short
     Dim findletter As Short
     Dim findposition As Short
     Dim CustName As String
@@ -648,13 +643,11 @@ Partial Public Class Calculator
     Dim length As Short
     Dim length2 As Short
     Dim topp As Integer
-    Dim toppp As Integer
     Dim choosename As Short
     Dim callanswer1 As Short
     Dim callanswer2 As Short
     Dim callanswer3 As Short
     Dim callanswer5 As Short
-    Dim cllnswr As Short
     Dim callanswer As Short
     Dim sumXtimesY As Double
     Dim goregression As Short
@@ -713,7 +706,6 @@ Partial Public Class Calculator
     Dim highcount As Integer
     Dim trans As Double
     Dim median As Double
-    Dim moths As Double
     Dim flip As Short
     Dim nn As Single
     Dim n As Short, n1 As Short, n2 As Short
@@ -728,8 +720,6 @@ Partial Public Class Calculator
     Dim samplevariance As Double
     Dim samplestddev As Double
     Dim samplestats As String
-    Dim eed As Double
-    Dim eef As Double
     Dim degback As Short
     Dim RegisterKEY As String
     Dim decimalcount As Short
@@ -758,8 +748,6 @@ Partial Public Class Calculator
     Dim memory() As String
     Dim memorylabel() As String
     Dim memcolor() As String
-    Dim memmory As Double
-    Dim peat As Short
     Dim meen As Double
     Dim meensqrd As Double
     Dim meensqrd2 As Double
@@ -779,7 +767,6 @@ Partial Public Class Calculator
     Dim carrypast As Double
     Dim tapeback As String
     Dim scrll As Short
-    Dim scrlll As Short
     Dim dcount As Short
     Dim openforinterest As Short
     Dim memread As Short
