@@ -7,7 +7,7 @@ Partial Public Class Calculator
     Dim PTbrush As Object
 
     Private Sub BarGraph_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BarGraph.Click
-        Dim xy, bigstinky As String
+        Dim xy, shortname As String
         Dim jj, bb, bbb, jjj, KK, LL, CC As Single
         Dim redpen As Pen
         redpen = New Pen(Color.Red, 1)
@@ -30,10 +30,10 @@ Partial Public Class Calculator
         If skipload = 0 Then
             If OpenFileDialog1.ShowDialog = DialogResult.OK Then
                 FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
-                bigstinky = getfileonly(OpenFileDialog1.FileName)
+                shortname = getfileonly(OpenFileDialog1.FileName)
 
                 liste("Bar Graph of data:")
-                liste("File: " & bigstinky)
+                liste("File: " & shortname)
                 ' A new file starts a new count, sum and extremes.
                 bars = 0 : Ysum = 0 : ymax = -10 ^ 200 : ymin = 10 ^ 200
                 Do While Not EOF(1)
